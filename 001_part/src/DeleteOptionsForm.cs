@@ -1,0 +1,263 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using System.IO;
+
+/// <summary>
+/// Dialog that picks what happens to removed duplicates and stores the choice in the shared
+/// settings.
+/// </summary>
+public sealed class DeleteOptionsForm : Form
+{
+	private System.ComponentModel.IContainer components;
+	private System.Windows.Forms.Button btnBrow;
+	private System.Windows.Forms.TextBox textBox2;
+	private System.Windows.Forms.RadioButton DHG;
+	private System.Windows.Forms.RadioButton radioButton2;
+	private System.Windows.Forms.RadioButton DHD;
+	private System.Windows.Forms.Label label1;
+	private System.Windows.Forms.Button btnOk;
+	private System.Windows.Forms.Button button3;
+	private System.Windows.Forms.FolderBrowserDialog folderBrowserDialog1;
+	public DeleteOptionsForm()
+	{
+		InitializeComponent();
+		LoadSettings();
+	}
+	private void InitializeComponent()
+	{
+        this.btnBrow = new System.Windows.Forms.Button();
+        this.textBox2 = new System.Windows.Forms.TextBox();
+        this.DHG = new System.Windows.Forms.RadioButton();
+        this.radioButton2 = new System.Windows.Forms.RadioButton();
+        this.DHD = new System.Windows.Forms.RadioButton();
+        this.label1 = new System.Windows.Forms.Label();
+        this.btnOk = new System.Windows.Forms.Button();
+        this.button3 = new System.Windows.Forms.Button();
+        this.folderBrowserDialog1 = new System.Windows.Forms.FolderBrowserDialog();
+        this.SuspendLayout();
+        // 
+        // btnBrow
+        // 
+        this.btnBrow.Location = new System.Drawing.Point(309, 105);
+        this.btnBrow.Name = "btnBrow";
+        this.btnBrow.Size = new System.Drawing.Size(75, 23);
+        this.btnBrow.TabIndex = 15;
+        this.btnBrow.Text = "...";
+        this.btnBrow.UseVisualStyleBackColor = true;
+        this.btnBrow.Click += new System.EventHandler(this.btnBrow_Click);
+        // 
+        // textBox2
+        // 
+        this.textBox2.Location = new System.Drawing.Point(12, 107);
+        this.textBox2.Name = "textBox2";
+        this.textBox2.ReadOnly = true;
+        this.textBox2.Size = new System.Drawing.Size(291, 20);
+        this.textBox2.TabIndex = 14;
+        // 
+        // DHG
+        // 
+        this.DHG.AutoSize = true;
+        this.DHG.Location = new System.Drawing.Point(12, 61);
+        this.DHG.Name = "DHG";
+        this.DHG.Size = new System.Drawing.Size(145, 17);
+        this.DHG.TabIndex = 13;
+        this.DHG.Text = "Delete to Recycle Bin";
+        this.DHG.UseVisualStyleBackColor = true;
+        this.DHG.CheckedChanged += new System.EventHandler(this.CheckedChanged);
+        // 
+        // radioButton2
+        // 
+        this.radioButton2.AutoSize = true;
+        this.radioButton2.Location = new System.Drawing.Point(12, 84);
+        this.radioButton2.Name = "radioButton2";
+        this.radioButton2.Size = new System.Drawing.Size(138, 17);
+        this.radioButton2.TabIndex = 12;
+        this.radioButton2.Text = "Move to specify path:";
+        this.radioButton2.UseVisualStyleBackColor = true;
+        this.radioButton2.CheckedChanged += new System.EventHandler(this.CheckedChanged);
+        // 
+        // DHD
+        // 
+        this.DHD.AutoSize = true;
+        this.DHD.Checked = true;
+        this.DHD.Location = new System.Drawing.Point(12, 38);
+        this.DHD.Name = "DHD";
+        this.DHD.Size = new System.Drawing.Size(235, 17);
+        this.DHD.TabIndex = 11;
+        this.DHD.TabStop = true;
+        this.DHD.Text = "Delete to Recycle Bin(can\'t be restored)";
+        this.DHD.UseVisualStyleBackColor = true;
+        this.DHD.CheckedChanged += new System.EventHandler(this.CheckedChanged);
+        // 
+        // label1
+        // 
+        this.label1.AutoSize = true;
+        this.label1.Location = new System.Drawing.Point(9, 9);
+        this.label1.Name = "label1";
+        this.label1.Size = new System.Drawing.Size(329, 13);
+        this.label1.TabIndex = 16;
+        this.label1.Text = "Please select one action you prefer to do after clearing repeat files?";
+        // 
+        // btnOk
+        // 
+        this.btnOk.Location = new System.Drawing.Point(229, 134);
+        this.btnOk.Name = "btnOk";
+        this.btnOk.Size = new System.Drawing.Size(75, 23);
+        this.btnOk.TabIndex = 17;
+        this.btnOk.Text = "OK";
+        this.btnOk.UseVisualStyleBackColor = true;
+        this.btnOk.Click += new System.EventHandler(this.OnSave);
+        // 
+        // button3
+        // 
+        this.button3.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+        this.button3.Location = new System.Drawing.Point(309, 134);
+        this.button3.Name = "button3";
+        this.button3.Size = new System.Drawing.Size(76, 23);
+        this.button3.TabIndex = 18;
+        this.button3.Text = "Cancel";
+        this.button3.UseVisualStyleBackColor = true;
+        this.button3.Click += new System.EventHandler(this.OnCancel);
+        // 
+        // DeleteOptionsForm
+        // 
+        this.AcceptButton = this.btnOk;
+        this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+        this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+        this.CancelButton = this.button3;
+        this.ClientSize = new System.Drawing.Size(397, 169);
+        this.Controls.Add(this.button3);
+        this.Controls.Add(this.btnOk);
+        this.Controls.Add(this.label1);
+        this.Controls.Add(this.btnBrow);
+        this.Controls.Add(this.textBox2);
+        this.Controls.Add(this.DHG);
+        this.Controls.Add(this.radioButton2);
+        this.Controls.Add(this.DHD);
+        this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
+        this.MaximizeBox = false;
+        this.MinimizeBox = false;
+        this.Name = "AddShortcut";
+        this.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;
+        this.Text = "Additional Actions";
+        this.Load += new System.EventHandler(this.OnCreateForm);
+        this.ResumeLayout(false);
+        this.PerformLayout();
+	}
+
+    public void LoadSettings()
+    {
+        this.Text=this.Text ;
+
+        this.Icon = ImageProvider.GetImage();
+
+        // Each stored delete type checks its matching radio button. Any other value leaves the
+        // designer default, which is DHD.
+        switch (FileHelper.SettingInfo.IgonreDefault)
+        {
+            case DuplicateFilesFinder.DupDeleteType.Recycle:
+                DHG.Checked = true;
+                break;
+            case DuplicateFilesFinder.DupDeleteType.Delete:
+                DHD.Checked = true;
+                break;
+            case DuplicateFilesFinder.DupDeleteType.MoveToFolder:
+                radioButton2.Checked = true;
+                textBox2.Text = FileHelper.SettingInfo.FilterModeDefaultPath;
+               radioButton2.Enabled = true;
+                           
+                break;    
+        }
+
+        //添加选项的最初默认状态
+        if (textBox2.Text.Length == 0)
+        {
+            // An empty path falls back to a FoundDataBack folder next to the executable.
+            textBox2.Text = Application.StartupPath + "\\FoundDataBack";               
+        }
+    }
+
+    private void OnCreateForm(object sender, EventArgs e)
+    {
+
+
+    }
+	// event : Save
+	private void OnSave(object sender, EventArgs e)
+	{
+		if(DHD.Checked)
+		{
+			FileHelper.SettingInfo.IgonreDefault=DuplicateFilesFinder.DupDeleteType.Delete;	//保留删除默认选择
+		}
+        else if (DHG.Checked)	// RECYCLE
+		{
+			FileHelper.SettingInfo.IgonreDefault=DuplicateFilesFinder.DupDeleteType.Recycle;	//保留删除默认选择
+		}
+		else // OTHER  DIRECTORY
+		{
+			// The target folder is created here so that a bad path is reported while the dialog is
+			// still open. On failure the settings are left unchanged and the dialog stays open.
+			try
+			{			
+				if(!System.IO.Directory.Exists(textBox2.Text))
+					System.IO.Directory.CreateDirectory(textBox2.Text);
+				FileHelper.SettingInfo.IgonreDefault=DuplicateFilesFinder.DupDeleteType.MoveToFolder;	//保留删除默认选择
+				FileHelper.SettingInfo.FilterModeDefaultPath = textBox2.Text;
+			}
+			catch
+			{
+				MessageBox.Show(this,"指定路径无法创建,请先创建相应文件夹才能继续！","Duplicate Files Finder",MessageBoxButtons.OK,MessageBoxIcon.Stop);
+				textBox2.Focus();
+				Cursor = Cursors.Default;
+				return;
+			}
+		}		
+
+		try
+		{
+			// Save errors are ignored, but the new choice stays in the in-memory settings for this
+			// session.
+			FileHelper.SaveSettingFile();
+		}
+		catch{}
+
+		Close();
+	}		
+	private void OnCancel(object sender, EventArgs e)
+	{
+		Close();
+	}
+	private void btnBrow_Click(object sender, System.EventArgs e)
+	{
+		if(folderBrowserDialog1.ShowDialog()==DialogResult.OK)
+			textBox2.Text=folderBrowserDialog1.SelectedPath;
+	}
+
+	/// <summary>
+	/// Shared by all three radio buttons. The path box and browse button are enabled only while the
+	/// move option is selected.
+	/// </summary>
+	private void CheckedChanged(object sender, System.EventArgs e)
+	{
+		if(radioButton2.Checked)
+		{
+			textBox2.Enabled=true;
+			btnBrow.Enabled=true;
+		}
+		else
+		{
+			textBox2.Enabled=false;
+			btnBrow.Enabled=false;
+		}
+	}
+	// Dispose
+	protected override void Dispose(bool disposing)
+	{
+		if(disposing && components != null)
+		{
+			components.Dispose();
+		}
+		base.Dispose(disposing);
+	}
+}

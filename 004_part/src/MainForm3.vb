@@ -1,0 +1,260 @@
+Partial Public NotInheritable Class MainForm3
+
+  Public Shared AppState As MainForm
+
+  Private Backgound As AppComponents
+
+  Private BackThread As System.Threading.Thread
+
+  Public Sub New()
+
+    InitializeComponent()
+    AppComponentsSetRefresher()
+
+  End Sub
+
+  Private Sub AppComponentsSetRefresher()
+    Me.Text = AppInfo.GetTitle()
+    Me.Icon = AppResources.CurrentUninstallerIcon()
+    _iconList.Images.Add(AppResources.FileFinderDirectoryIcon())
+    _iconList.Images.Add(AppResources.FileFinderFileIcon())
+    _iconList.Images.Add(AppResources.RegistryIcon())
+    _iconList.Images.Add(AppResources.TaskManagerIcon())
+  End Sub
+
+  Private Sub LeftOversForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    ' This runs on Load. AppState.ItemList must have a selected item with at least seven subitems,
+    ' since indexes 4, 5 and 6 are read.
+    Dim itm As ListViewItem = AppState.ItemList.SelectedItems.Item(0)
+    AppComponents.FakeFormHandle = Me
+    lblName.Text = itm.Text
+    lblFiles.ImageList = AppState.LargeImageList
+    lblFiles.ImageIndex = itm.ImageIndex
+    Backgound = New AppComponents(itm.Text, itm.SubItems(6).Text, itm.SubItems(4).Text, itm.SubItems(5).Text)
+  End Sub
+
+
+  Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Try
+      btnRefresh.Enabled = False
+      ' The button caption doubles as its state: one caption starts a scan, the other ends it.
+      ' Changing either string changes the logic.
+      If btnRefresh.Text = LookupString(892938942) Then
+        btnRefresh.Text = LookupString(892938928)
+        _entryList.Items.Clear()
+        btnClear.Enabled = False
+        StartScanningLeftovers()
+      Else
+        btnRefresh.Text = LookupString(892938942)
+        _statusLabel.Text = LookupString(892938919)
+        Application.DoEvents()
+        If _entryList.CheckedItems.Count > 0 Then
+          btnClear.Enabled = True
+          chkSelectAll.Enabled = True
+        Else
+          btnClear.Enabled = False
+          chkSelectAll.Enabled = False
+        End If
+        _statusLabel.Text = LookupString(892939646) & _entryList.Items.Count
+      End If
+    Catch ex As Exception
+      MessageBox.Show(Me, ex.Message, LookupString(892939628), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+    Finally
+      btnRefresh.Enabled = True
+    End Try
+  End Sub
+
+  Private Sub btnClear_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Dim obj As New ProgressDialog()
+    Dim LVItems As ListView.CheckedListViewItemCollection = _entryList.CheckedItems
+    Dim LVItemIF As Integer
+    ' The backup prompt is shown at most once per click, and only when a checked item is a
+    ' registry entry. It always comes before anything is deleted.
+    If Not FileDialogHelper._sizeWarningShown Then
+      For Each LVItem As ListViewItem In LVItems
+        If LVItem.SubItems(2).Text = LookupString(892939550) Then
+          If MessageBox.Show(LookupString(892939533), LookupString(892939769), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            Me.Cursor = Cursors.WaitCursor
+            FileDialogHelper.SaveAndVerifyFile(SaveFileDialog, AppState.StatusLabel, False)
+            Me.Cursor = Cursors.Default
+          End If
+          Exit For
+        End If
+      Next
+    End If
+    Application.DoEvents()
+    obj.SetAnimation(ProgressDialog.Animation.FileDelete)
+    obj.StartProgress(Me.Handle.ToInt32(), LookupString(892939755), LookupString(892939674))
+    Threading.Thread.Sleep(1000)
+    _entryList.BeginUpdate()
+    Dim lx As Byte = 0
+    LVItemIF = 0
+    ' The list is walked twice (lx 0 and 1), and the progress total is Count * 2 to match. Errors
+    ' are silent on the first pass and shown only on the second, so a failed item gets a retry
+    ' before the user hears of it.
+    Do
+      For Each itm As ListViewItem In LVItems
+        ' A True return ends the whole operation at once; items already handled stay removed.
+        If obj.UpdateProgressFull(LVItemIF, LVItems.Count * 2, LookupString(892938450) & itm.Text) Then
+          obj.Dispose()
+          Exit Sub
+        End If
+        Select Case itm.SubItems(2).Text
+          Case LookupString(892939550)
+            If Backgound.coLeftOverRegistryClean(itm.Text) Then
+              itm.Remove()
+            End If
+          Case LookupString(892939707), LookupString(892939690), LookupString(892939354)
+            Try
+              ' An item leaves the list only when DeleteFile returns nonzero.
+              If ShellFileOperation.DeleteFile(itm.Text, True) <> 0 Then
+                itm.Remove()
+              End If
+            Catch ex As Exception
+              If lx = 1 Then
+                MessageBox.Show(ex.Message, LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+              End If
+            End Try
+          Case LookupString(892939341)
+            Try
+              If ShellFileOperation.DeleteFile(itm.Text, True) <> 0 Then
+                itm.Remove()
+              End If
+            Catch ex As Exception
+              ' A folder whose delete threw still leaves the list if the directory no longer
+              ' exists.
+              If Not IO.Directory.Exists(itm.Text) Then
+                itm.Remove()
+              End If
+              If lx = 1 Then
+                MessageBox.Show(ex.Message, LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+              End If
+            End Try
+        End Select
+        LVItemIF += 1
+        Application.DoEvents()
+      Next
+      lx += 1
+    Loop While lx <= 1
+    obj.Dispose()
+    Application.DoEvents()
+    ' The window stays on top until the first Timer tick, when BlocIsOver clears TopMost and stops
+    ' the timer.
+    TopMost = True
+    Application.DoEvents()
+    Timer.Enabled = True
+    _entryList.EndUpdate()
+    ' Disabling Clear depends on the checked count after removal, not on the total rows left.
+    If _entryList.CheckedItems.Count = 0 Then
+      _statusLabel.Text = LookupString(892939386)
+      btnClear.Enabled = False
+    Else
+      _statusLabel.Text = _entryList.CheckedItems.Count & LookupString(892939279)
+    End If
+  End Sub
+
+  Private Sub OpenRegEdit(ByVal sender As Object, ByVal e As System.EventArgs)
+    ' btnSearch is only enabled while a row is selected, so SelectedItems(0) exists here.
+    Select Case _entryList.SelectedItems(0).SubItems(2).Text
+      Case LookupString(892939550)
+        Try
+          NativeMethods.OpenRegEdit(_entryList.SelectedItems(0).Text, String.Empty)
+        Catch
+        End Try
+      Case LookupString(892939707), LookupString(892939690), LookupString(892939354)
+        Try
+          Process.Start(LookupString(892938395), LookupString(892939302) & _entryList.SelectedItems(0).Text)
+        Catch ex As Exception
+          MessageBox.Show(ex.Message, LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End Try
+      Case LookupString(892939341)
+        Try
+          Process.Start(LookupString(892939474), _entryList.SelectedItems(0).Text)
+        Catch ex As Exception
+          MessageBox.Show(ex.Message, LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End Try
+    End Select
+    Application.DoEvents()
+  End Sub
+
+  Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    btnCancel.Enabled = False
+    Me.Close()
+  End Sub
+
+  Private Sub chkSelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    For Each itm As ListViewItem In _entryList.Items
+      itm.Checked = chkSelectAll.Checked
+    Next
+  End Sub
+
+  Private Sub LogExtender_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    If BackThread IsNot Nothing Then
+      ' After Abort, the loop keeps pumping messages until the thread reports Stopped.
+      If Not BackThread.ThreadState = Threading.ThreadState.Stopped Then
+        BackThread.Abort()
+        While Not BackThread.ThreadState = Threading.ThreadState.Stopped
+          Application.DoEvents()
+        End While
+      End If
+    End If
+  End Sub
+
+  Private Sub LeftOversResizing(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    AppComponents.PubFnc_width = Me.Width
+    If Me.WindowState = FormWindowState.Maximized Then
+      Dim lx As Byte
+      For lx = 0 To CByte(_entryList.Columns.Count - 1)
+        ' A width of -2 sizes each column to fit its header.
+        _entryList.Columns.Item(lx).Width = -2
+      Next
+    End If
+  End Sub
+
+
+  Private Sub ColumnClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    ListViewItemComparer.SortColumn(_entryList, e)
+  End Sub
+
+
+  Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Try
+      ' A double-click always goes to the registry editor, whatever the entry type.
+      NativeMethods.OpenRegEdit(_entryList.SelectedItems(0).Text, String.Empty)
+    Catch
+    End Try
+  End Sub
+
+  Private Sub ToggingBtnsSearch(ByVal sender As Object, ByVal e As System.EventArgs)
+    If _entryList.SelectedItems.Count > 0 Then
+      btnSearch.Enabled = True
+    Else
+      btnSearch.Enabled = False
+    End If
+  End Sub
+
+
+  Private Sub BlocIsOver(ByVal sender As Object, ByVal e As System.EventArgs)
+    Timer.Enabled = False
+    Me.TopMost = False
+  End Sub
+
+
+  Private Sub StartScanningLeftovers()
+    Backgound.LeftOversSearcherRegFolders()
+    Backgound.LeftOversSearcherFileFolders()
+    Application.DoEvents()
+    btnRefresh.Text = LookupString(892938942)
+    ' The window closes when nothing is checked after a scan, even if unchecked entries were
+    ' listed.
+    If _entryList.CheckedItems.Count > 0 Then
+      btnClear.Enabled = True
+      chkSelectAll.Enabled = True
+      _statusLabel.Text = LookupString(892939646) & _entryList.Items.Count
+    Else
+      MessageBox.Show(LookupString(892939457), LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+      Me.Close()
+    End If
+  End Sub
+
+End Class
