@@ -22,6 +22,29 @@ Public NotInheritable Class AppInfo
     Public Shared Function GetMinorVersion() As Integer
         Return pi_VersionInfo.FileMinorPart
     End Function
+    ' Title of the programs' windows: product name and version.
+    Public Shared Function GetTitle() As String
+        Return AppName & " " & AppVer
+    End Function
+    Public Shared Function MainFormTitle() As String
+        Return GetTitle()
+    End Function
+    Public Shared ReadOnly Property AppName() As String
+        Get
+            Return GetProduct()
+        End Get
+    End Property
+    Public Shared ReadOnly Property AppVer() As String
+        Get
+            Return GetMajorVersion() & "." & GetMinorVersion()
+        End Get
+    End Property
+    Public Shared ReadOnly Property AppBuild() As String
+        Get
+            Return pi_VersionInfo.FileBuildPart.ToString()
+        End Get
+    End Property
+
     Public Shared Function GetProcessName() As String
         Return Process.GetCurrentProcess.ProcessName
     End Function
