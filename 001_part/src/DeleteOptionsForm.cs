@@ -150,13 +150,13 @@ public sealed class DeleteOptionsForm : Form
     {
         this.Text=this.Text ;
 
-        this.Icon = ImageProvider.GetImage();
+        this.Icon = Resources.GetAppIcon();
 
         // Each stored delete type checks its matching radio button. Any other value leaves the
         // designer default, which is DHD.
-        switch (FileHelper.SettingInfo.IgonreDefault)
+        switch (FileHelper.SettingInfo.DeleteType)
         {
-            case DuplicateFilesFinder.DupDeleteType.Recycle:
+            case DuplicateFilesFinder.DupDeleteType.RecycleBin:
                 DHG.Checked = true;
                 break;
             case DuplicateFilesFinder.DupDeleteType.Delete:
@@ -164,7 +164,7 @@ public sealed class DeleteOptionsForm : Form
                 break;
             case DuplicateFilesFinder.DupDeleteType.MoveToFolder:
                 radioButton2.Checked = true;
-                textBox2.Text = FileHelper.SettingInfo.FilterModeDefaultPath;
+                textBox2.Text = FileHelper.SettingInfo.ExcludedPattern;
                radioButton2.Enabled = true;
                            
                 break;    
@@ -188,11 +188,11 @@ public sealed class DeleteOptionsForm : Form
 	{
 		if(DHD.Checked)
 		{
-			FileHelper.SettingInfo.IgonreDefault=DuplicateFilesFinder.DupDeleteType.Delete;	//保留删除默认选择
+			FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.Delete;	//保留删除默认选择
 		}
         else if (DHG.Checked)	// RECYCLE
 		{
-			FileHelper.SettingInfo.IgonreDefault=DuplicateFilesFinder.DupDeleteType.Recycle;	//保留删除默认选择
+			FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.RecycleBin;	//保留删除默认选择
 		}
 		else // OTHER  DIRECTORY
 		{
@@ -202,8 +202,8 @@ public sealed class DeleteOptionsForm : Form
 			{			
 				if(!System.IO.Directory.Exists(textBox2.Text))
 					System.IO.Directory.CreateDirectory(textBox2.Text);
-				FileHelper.SettingInfo.IgonreDefault=DuplicateFilesFinder.DupDeleteType.MoveToFolder;	//保留删除默认选择
-				FileHelper.SettingInfo.FilterModeDefaultPath = textBox2.Text;
+				FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.MoveToFolder;	//保留删除默认选择
+				FileHelper.SettingInfo.ExcludedPattern = textBox2.Text;
 			}
 			catch
 			{

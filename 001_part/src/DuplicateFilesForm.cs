@@ -655,7 +655,7 @@ public sealed class DuplicateFilesForm : Form
         // matches "C:\".
         if (FinderSettings.Instance.Drives.Count == 0)
         {
-            char systemDrive = Environment.SystemDirectory.ToLower()[0];
+            char systemDrive = Environment.GetEnvironmentVariable("SystemDrive").ToLower()[0];
             foreach (ListViewItem item in foundFilesTreeListView.Items)
             {
                 if (item.Text.ToLower()[0] == systemDrive)
@@ -806,8 +806,8 @@ public sealed class DuplicateFilesForm : Form
 
             if (settings.DeleteType == DuplicateFilesFinder.DupDeleteType.Delete)
             {
-                progress.SetAnimation(ProgressDialog.ProgressStep.FileDelete);
-                progress.Start(0, StringTable.Get(1936319868), StringTable.Get(1936319851));
+                progress.SetAnimation(ProgressDialog.DialogAnimation.DeleteFile);
+                progress.StartProgress(0, StringTable.Get(1936319868), StringTable.Get(1936319851));
                 Application.DoEvents();
                 statusLabel.Text = StringTable.Get(1936319160);
                 Application.DoEvents();
@@ -815,7 +815,7 @@ public sealed class DuplicateFilesForm : Form
                 {
                     // A true result ends the batch. The return still runs the finally block, so
                     // the summary, re-enable and drive reload happen on cancel too.
-                    if (progress.ReportProgress(processed, files.Count, StringTable.Get(1936319129) + file.FullPath))
+                    if (progress.UpdateProgressFull(processed, files.Count, StringTable.Get(1936319129) + file.FullPath))
                     {
                         return;
                     }
@@ -851,14 +851,14 @@ public sealed class DuplicateFilesForm : Form
                     SystemCommands.EmptyRecycleBin();
                     System.Threading.Thread.Sleep(3000);
                 }
-                progress.SetAnimation(ProgressDialog.ProgressStep.FileRecycle);
-                progress.Start(0, StringTable.Get(1936319868), StringTable.Get(1936319009), files.Count);
+                progress.SetAnimation(ProgressDialog.DialogAnimation.FileRecycle);
+                progress.StartProgressWithTotal(0, StringTable.Get(1936319868), StringTable.Get(1936319009), files.Count);
                 Application.DoEvents();
                 statusLabel.Text = StringTable.Get(1936319095);
                 Application.DoEvents();
                 foreach (FileEntry file in files)
                 {
-                    if (progress.ReportProgress(processed, files.Count, StringTable.Get(1936319129) + file.FullPath))
+                    if (progress.UpdateProgressFull(processed, files.Count, StringTable.Get(1936319129) + file.FullPath))
                     {
                         return;
                     }
@@ -902,14 +902,14 @@ public sealed class DuplicateFilesForm : Form
                         Directory.CreateDirectory(Application.StartupPath + StringTable.Get(1936324219));
                     }
                 }
-                progress.SetAnimation(ProgressDialog.ProgressStep.FileMove);
-                progress.Start(0, StringTable.Get(1936319413), StringTable.Get(1936319398));
+                progress.SetAnimation(ProgressDialog.DialogAnimation.FileMove);
+                progress.StartProgress(0, StringTable.Get(1936319413), StringTable.Get(1936319398));
                 Application.DoEvents();
                 statusLabel.Text = StringTable.Get(1936319478);
                 Application.DoEvents();
                 foreach (FileEntry file in files)
                 {
-                    if (progress.ReportProgress(processed, files.Count, StringTable.Get(1936319285) + file.FullPath))
+                    if (progress.UpdateProgressFull(processed, files.Count, StringTable.Get(1936319285) + file.FullPath))
                     {
                         return;
                     }
@@ -1121,7 +1121,7 @@ public sealed class DuplicateFilesForm : Form
 
     private void menuAbout_Click(object sender, EventArgs e)
     {
-        AboutDialog dialog = new AboutDialog();
+        AboutForm dialog = new AboutForm();
         dialog.ShowDialog(this);
     }
 

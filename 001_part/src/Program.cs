@@ -19,7 +19,7 @@ static class Program
 		{
 			Application.EnableVisualStyles();
 			Application.SetCompatibleTextRenderingDefault(false);
-            Application.Run(new Form1());
+            Application.Run(new DuplicateFilesForm());
 
             // Settings are saved after the main form closes. A failure here is ignored so that it
             // does not raise the error box.

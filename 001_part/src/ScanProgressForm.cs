@@ -13,7 +13,7 @@ using System.ComponentModel;
 /// </summary>
 public sealed class ScanProgressForm : Form
 {
-	public static Form1 MainForm;
+	public static DuplicateFilesForm MainForm;
 
     private IContainer components;
 	private System.Windows.Forms.Button btnClose;
@@ -38,9 +38,9 @@ public sealed class ScanProgressForm : Form
     private void OnCreateForm()
     {
         this.Text = "Searching repeat files";
-        Icon = ImageProvider.GetImage();
+        Icon = Resources.GetAppIcon();
         progressBar1.Visible = true;
-        pictureBox1.Image = ImageProvider.GetLoadingImage();
+        pictureBox1.Image = Resources.GetLoadingImage();
         label2.Text = "Searching....";
 
         InitCountInfo();
@@ -63,7 +63,7 @@ public sealed class ScanProgressForm : Form
 
 	private void GetPathFilesCache()
 	{
-		foreach (MySearchPathsFilesItem searchItem in FileHelper.SettingInfo.SearchPathsFilesCol)
+		foreach (DriveSelection searchItem in FileHelper.SettingInfo.Drives)
 		{
 			this.ScanFolder(searchItem.Path, searchItem.Path);
 		}
@@ -335,7 +335,7 @@ public sealed class ScanProgressForm : Form
 	// InitCreaterInfo
 	private void InitCreaterInfo(string s)
 	{			
-			MainForm.lblCountInfo.Text = s;
+			MainForm.statusLabel.Text = s;
 	}
 	// AddItem
 	private void AddItem(FileEntry cell ,bool bNewLine)
@@ -381,9 +381,9 @@ public sealed class ScanProgressForm : Form
 				dgccc.Style.BackColor = cell.RowColor;
 			}
 
-            MainForm.dgfiles.Rows.Add(dgr);
+            MainForm.resultsGrid.Rows.Add(dgr);
 
-            InitCreaterInfo("(Searching...) Found " + MainForm.dgfiles.Rows.Count);
+            InitCreaterInfo("(Searching...) Found " + MainForm.resultsGrid.Rows.Count);
 		}
 		catch{}
 
