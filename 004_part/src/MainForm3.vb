@@ -83,7 +83,7 @@ Partial Public NotInheritable Class MainForm3
       Next
     End If
     Application.DoEvents()
-    obj.SetAnimation(ProgressDialog.Animation.FileDelete)
+    obj.SetAnimation(ProgressDialog.DialogAnimation.DeleteFile)
     obj.StartProgress(Me.Handle.ToInt32(), LookupString(892939755), LookupString(892939674))
     Threading.Thread.Sleep(1000)
     _entryList.BeginUpdate()
@@ -106,8 +106,8 @@ Partial Public NotInheritable Class MainForm3
             End If
           Case LookupString(892939707), LookupString(892939690), LookupString(892939354)
             Try
-              ' An item leaves the list only when DeleteFile returns nonzero.
-              If ShellFileOperation.DeleteFile(itm.Text, True) <> 0 Then
+              ' An item leaves the list only when DeleteFile returns 0, the shell's success.
+              If ShellFileOperation.DeleteFile(itm.Text, True) = 0 Then
                 itm.Remove()
               End If
             Catch ex As Exception
@@ -117,7 +117,7 @@ Partial Public NotInheritable Class MainForm3
             End Try
           Case LookupString(892939341)
             Try
-              If ShellFileOperation.DeleteFile(itm.Text, True) <> 0 Then
+              If ShellFileOperation.DeleteFile(itm.Text, True) = 0 Then
                 itm.Remove()
               End If
             Catch ex As Exception
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class MainForm3
 
 
   Private Sub ColumnClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
-    ListViewItemComparer.SortColumn(_entryList, e)
+    ListViewItemComparer.SortListView(_entryList, e)
   End Sub
 
 

@@ -30,6 +30,21 @@ Public NotInheritable Class NativeMethods
 
 #Region " Methods "
 
+#Region " OpenRegEdit "
+
+    ''' <summary>
+    ''' The registry editor opens at the key kept in its LastKey setting, so the key is stored there
+    ''' and the editor started. value is not selected.
+    ''' </summary>
+    Public Shared Sub OpenRegEdit(ByVal key As String, ByVal value As String)
+        Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
+            settings.SetValue("LastKey", key)
+        End Using
+        System.Diagnostics.Process.Start("regedit")
+    End Sub
+
+#End Region
+
 #Region " ShellExecute "
 
     ''' <summary>

@@ -23,6 +23,20 @@ Partial Public NotInheritable Class ProgressDialog
 
 #End Region
 
+#Region " Enums "
+
+    ''' <summary>
+    ''' Animation resource ids in the library LoadLibrary opens; None keeps the current animation.
+    ''' </summary>
+    Public Enum DialogAnimation As Short
+        None = 0
+        FileMove = 160
+        FileRecycle = 162
+        DeleteFile = 164
+    End Enum
+
+#End Region
+
 #Region " Constructor "
 
     ''' <summary>
@@ -42,7 +56,8 @@ Partial Public NotInheritable Class ProgressDialog
 
     ''' <summary>
     ''' The animation library is freed, then the dialog is stopped. ReleaseComObject sits in Finally
-    ''' so the COM reference is dropped even if stopping throws.
+    ''' so the COM reference is dropped even if stopping throws; it runs only when _dialog is a COM
+    ''' object.
     ''' </summary>
     Public Sub Dispose() Implements System.IDisposable.Dispose
         If _libraryHandle <> 0 Then
@@ -52,7 +67,9 @@ Partial Public NotInheritable Class ProgressDialog
             Try
                 _dialog.StopProgressDialog()
             Finally
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(_dialog)
+                If System.Runtime.InteropServices.Marshal.IsComObject(_dialog) Then
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(_dialog)
+                End If
             End Try
         End If
     End Sub
