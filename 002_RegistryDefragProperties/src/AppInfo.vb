@@ -56,7 +56,7 @@ Public NotInheritable Class AppInfo
         ' sessions share it, but a renamed executable does not.
         Dim mutex As New System.Threading.Mutex(False, "Global\" + GetProcessName(), createdNew)
 
-        If createdNew Then Return False Else Return True
+        If createdNew Then Return True Else Return False
     End Function
 
 End Class

@@ -123,7 +123,7 @@ Public NotInheritable Class SidHelper
   ByRef use As Integer) As Boolean
 
     Private Declare Auto Function LookupAccountSid Lib "advapi32.dll" ( _
-      ByVal lpSystemName As String, _
+      <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpSystemName As String, _
       ByVal Sid As IntPtr, _
       ByVal name As StringBuilder, _
       ByRef cbName As Integer, _
