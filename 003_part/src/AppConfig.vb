@@ -13,4 +13,22 @@ Public NotInheritable Class AppConfig
 
 #End Region
 
+#Region "Methods"
+
+    ''' <summary>
+    ''' The licence check. No licence key exists for this build, so nothing passes it.
+    ''' </summary>
+    Public Shared Function aw() As Boolean
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The stored serial; none is stored here, so it is empty.
+    ''' </summary>
+    Public Shared Function kf() As String
+        Return String.Empty
+    End Function
+
+#End Region
+
 End Class

@@ -9,4 +9,21 @@ Public NotInheritable Class VersionInfo
 
 #End Region
 
+#Region "Methods"
+
+    ' Company, product and version (major.minor) of the entry assembly's file, as 002's AppInfo reads them.
+    Public Shared Function bh() As String
+        Return Version.CompanyName
+    End Function
+
+    Public Shared Function kg() As String
+        Return Version.ProductName
+    End Function
+
+    Public Shared Function ki() As String
+        Return Version.FileMajorPart & "." & Version.FileMinorPart
+    End Function
+
+#End Region
+
 End Class
