@@ -97,6 +97,7 @@ Partial Public NotInheritable Class MainForm3
         ' A True return ends the whole operation at once; items already handled stay removed.
         If obj.UpdateProgressFull(LVItemIF, LVItems.Count * 2, LookupString(892938450) & itm.Text) Then
           obj.Dispose()
+          _entryList.EndUpdate()
           Exit Sub
         End If
         Select Case itm.SubItems(2).Text
