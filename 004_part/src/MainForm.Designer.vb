@@ -155,18 +155,22 @@ Partial Class MainForm
         '
         'LargeIconToolStripMenuItem
         '
+        Me.LargeIconToolStripMenuItem.Checked = True
+        Me.LargeIconToolStripMenuItem.CheckOnClick = True
         Me.LargeIconToolStripMenuItem.Name = ResourceStrings.LookupString(892941341)
         Me.LargeIconToolStripMenuItem.Size = New System.Drawing.Size(134, 22)
         Me.LargeIconToolStripMenuItem.Text = ResourceStrings.LookupString(892941374)
         '
         'ListToolStripMenuItem
         '
+        Me.ListToolStripMenuItem.CheckOnClick = True
         Me.ListToolStripMenuItem.Name = ResourceStrings.LookupString(892941356)
         Me.ListToolStripMenuItem.Size = New System.Drawing.Size(134, 22)
         Me.ListToolStripMenuItem.Text = ResourceStrings.LookupString(892941527)
         '
         'DetailsToolStripMenuItem
         '
+        Me.DetailsToolStripMenuItem.CheckOnClick = True
         Me.DetailsToolStripMenuItem.Name = ResourceStrings.LookupString(892941514)
         Me.DetailsToolStripMenuItem.Size = New System.Drawing.Size(134, 22)
         Me.DetailsToolStripMenuItem.Text = ResourceStrings.LookupString(892941406)

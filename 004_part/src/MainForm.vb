@@ -37,8 +37,8 @@ Partial Public NotInheritable Class MainForm
         rclkmenu_exit.Image = AppResources.ExitIcon().ToBitmap
 
 
-        ' Parent of the system folder, e.g. C:\Windows\System32 gives C:\Windows.
-        windowsPath = IO.Directory.GetParent(Environment.SystemDirectory).ToString
+        ' The Windows folder, e.g. C:\Windows.
+        windowsPath = Environment.GetEnvironmentVariable("windir")
 
         ' These default images occupy index 0 of each list, which rebuildListview keeps.
         SIZE16_ICONSMALLIMGLIST.Images.Add(AppResources.SmallDefaultImage())
@@ -53,6 +53,7 @@ Partial Public NotInheritable Class MainForm
         'Set controls as Form
         ItemListForm._dialogContext = Me
         MainForm3.AppState = Me
+        ResultsForm._resultsContext = Me
 
         registrySettings = New StartupRegistry
 

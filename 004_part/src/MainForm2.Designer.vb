@@ -15,4 +15,32 @@ Partial Class MainForm2
     Private components As System.ComponentModel.IContainer
 
     Private lblFilesD As System.Windows.Forms.Label
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblFilesD = New System.Windows.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'lblFilesD
+        '
+        Me.lblFilesD.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblFilesD.Name = "lblFilesD"
+        Me.lblFilesD.Text = "Please wait..."
+        Me.lblFilesD.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'MainForm2
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(300, 70)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.lblFilesD)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.Name = "MainForm2"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.TopMost = True
+        Me.ResumeLayout(False)
+
+    End Sub
 End Class

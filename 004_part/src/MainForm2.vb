@@ -26,4 +26,8 @@ Public NotInheritable Class MainForm2
 
 #End Region
 
+    Private Sub InitializeUIElements()
+        Me.Text = AppInfo.GetTitle()
+    End Sub
+
 End Class

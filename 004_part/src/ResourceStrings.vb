@@ -36,6 +36,8 @@ Friend Module ResourceStrings
           Dim callingAssembly As Assembly = Assembly.GetCallingAssembly()
           IntegrityFlag = 1610370
           Dim rs As Stream = myAssembly.GetManifestResourceStream(ChrW(&H2001) & ChrW(&H2008) & ChrW(&H2008) & ChrW(&H2005) & ChrW(&H2006) & ChrW(&H2000) & ChrW(&H2001) & ChrW(&H2002) & ChrW(&H2004) & ChrW(&H2006) & ChrW(&H200A) & ChrW(&H2008) & ChrW(&H2005) & ChrW(&H2003))
+          ' The assembly holds no string table: the id stands for its string.
+          If rs Is Nothing Then Return StrtIdentification.ToString()
           Dim frameIndex As Integer = 1
           Dim trace As New StackTrace(frameIndex, False)
           IntegrityFlag = IntegrityFlag Xor (6470 Or frameIndex)
