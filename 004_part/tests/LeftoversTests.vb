@@ -6,7 +6,7 @@ Public Class LeftoversTests
         ' Mono reads MONO_REGISTRY_PATH when the registry is first touched; the first test class of
         ' this assembly to run sets it.
         If Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH") Is Nothing Then
-            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", IO.Path.Combine(IO.Path.GetTempPath(), "uninstaller-tests-" & Process.GetCurrentProcess().Id))
+            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "uninstaller-tests-" & Process.GetCurrentProcess().Id))
         End If
     End Sub
 
@@ -23,50 +23,43 @@ Public Class LeftoversTests
     End Function
 
     Private Shared Sub Click(ByVal form As Object, ByVal name As String)
-        DirectCast(Member(form, name), System.Windows.Forms.Button).PerformClick()
+        DirectCast(Member(form, name), Button).PerformClick()
     End Sub
 
     ''' <summary>A program with an uninstall entry, two leftover keys and an install folder with files.</summary>
     Private Class Program
         Public ReadOnly Name As String = "H4 Leftover " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Public ReadOnly KeyName As String = Name.Replace(" ", "")
-        Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), KeyName)
+        Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), KeyName)
         Public ReadOnly EntryKey, OwnKey, VendorKey As String
 
         Public Sub New()
-            IO.Directory.CreateDirectory(Folder)
-            IO.File.WriteAllText(IO.Path.Combine(Folder, "a.txt"), "a")
-            IO.File.WriteAllText(IO.Path.Combine(Folder, "b.dat"), "b")
-            Dim lm As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
-            Using entry As Microsoft.Win32.RegistryKey = lm.CreateSubKey(Lookup(892937339) & "\" & KeyName)
+            Directory.CreateDirectory(Folder)
+            File.WriteAllText(Path.Combine(Folder, "a.txt"), "a")
+            Using entry As RegistryKey = Registry.LocalMachine.CreateSubKey(Lookup(892937339) & "\" & KeyName)
                 entry.SetValue("DisplayName", Name)
-                entry.SetValue("DisplayVersion", "1.0")
-                entry.SetValue("Publisher", "H4 Vendor")
                 entry.SetValue("UninstallString", "/bin/true")
                 entry.SetValue("InstallLocation", Folder)
                 EntryKey = entry.Name
             End Using
-            Using own As Microsoft.Win32.RegistryKey = lm.CreateSubKey("Software\" & Name)
+            Using own As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\" & Name)
                 own.SetValue("Path", Folder)
                 OwnKey = own.Name
             End Using
-            Using vendor As Microsoft.Win32.RegistryKey = lm.CreateSubKey("Software\H4 Vendor\" & Name)
+            Using vendor As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\H4 Vendor\" & Name)
                 VendorKey = vendor.Name
             End Using
         End Sub
     End Class
 
     Private Shared Function KeyExists(ByVal path As String) As Boolean
-        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(path.Substring(path.IndexOf("\"c) + 1))
+        Using k As RegistryKey = Registry.LocalMachine.OpenSubKey(path.Substring(path.IndexOf("\"c) + 1))
             Return k IsNot Nothing
         End Using
     End Function
 
-    Private Shared Function Row(ByVal form As MainForm3, ByVal text As String) As System.Windows.Forms.ListViewItem
-        For Each itm As System.Windows.Forms.ListViewItem In form._entryList.Items
-            If itm.Text = text Then Return itm
-        Next
-        Return Nothing
+    Private Shared Function Row(ByVal form As MainForm3, ByVal text As String) As ListViewItem
+        Return form._entryList.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = text)
     End Function
 
     ''' <summary>
@@ -77,21 +70,21 @@ Public Class LeftoversTests
     Private Shared Sub Uninstall(ByVal prog As Program, ByVal action As Action(Of MainForm3), Optional ByVal cancelProgress As Boolean = False)
         Dim main As New MainForm()
         main.Show()
-        Dim item As System.Windows.Forms.ListViewItem = Nothing
+        Dim item As ListViewItem = Nothing
         Dim sw As Stopwatch = Stopwatch.StartNew()
         Do While item Is Nothing AndAlso sw.ElapsedMilliseconds < 20000
-            System.Windows.Forms.Application.DoEvents()
-            item = main.ItemList.Items.Cast(Of System.Windows.Forms.ListViewItem)().FirstOrDefault(Function(i) i.Text = prog.Name)
+            Application.DoEvents()
+            item = main.ItemList.FindItemWithText(prog.Name)
         Loop
-        Xunit.Assert.NotNull(item)
+        Assert.NotNull(item)
         item.Selected = True
-        System.Windows.Forms.Application.DoEvents()
+        Application.DoEvents()
         Dim failure As Exception = Nothing
         Dim opened As Boolean = False
-        Dim driver As New System.Windows.Forms.Timer With {.Interval = 100}
-        Dim closer As New System.Windows.Forms.Timer With {.Interval = 100}
+        Dim driver As New Timer With {.Interval = 100}
+        Dim closer As New Timer With {.Interval = 100}
         AddHandler driver.Tick, Sub()
-                                    Dim f As MainForm3 = System.Windows.Forms.Application.OpenForms.OfType(Of MainForm3)().FirstOrDefault()
+                                    Dim f As MainForm3 = Application.OpenForms.OfType(Of MainForm3)().FirstOrDefault()
                                     If f Is Nothing Then Return
                                     driver.Stop()
                                     opened = True
@@ -103,51 +96,52 @@ Public Class LeftoversTests
                                     f.Close()
                                 End Sub
         AddHandler closer.Tick, Sub()
-                                    For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                         If f.GetType().Name = "MessageBoxForm" Then f.Close()
-                                        Dim bar As Boolean = f.Controls.OfType(Of System.Windows.Forms.ProgressBar)().Any()
-                                        If cancelProgress AndAlso bar Then f.Controls.OfType(Of System.Windows.Forms.Button)().First().PerformClick()
+                                        Dim bar As Boolean = f.Controls.OfType(Of ProgressBar)().Any()
+                                        If cancelProgress AndAlso bar Then f.Controls.OfType(Of Button)().First().PerformClick()
                                     Next
                                 End Sub
         driver.Start()
         closer.Start()
-        DirectCast(Member(main, "MnuUnn"), System.Windows.Forms.ToolStripItem).PerformClick()
+        DirectCast(Member(main, "MnuUnn"), ToolStripItem).PerformClick()
         driver.Dispose()
         closer.Dispose()
         main.Close()
         main.Dispose()
-        Xunit.Assert.True(opened)
+        If Directory.Exists(prog.Folder) Then Directory.Delete(prog.Folder, True)
+        Assert.True(opened)
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
-    <Xunit.Fact>
+    <Fact>
     Public Sub Scan_lists_leftover_keys_and_folder_checked_with_types_and_count_and_select_all_toggles_them()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
                             Click(f, "btnRefresh")
                             Dim keyType As String = Lookup(892939550)
                             For Each key As String In New String() {prog.EntryKey, prog.OwnKey, prog.VendorKey}
-                                Dim r As System.Windows.Forms.ListViewItem = Row(f, key)
-                                Xunit.Assert.NotNull(r)
-                                Xunit.Assert.Equal(keyType, r.SubItems(2).Text)
-                                Xunit.Assert.Equal(2, r.ImageIndex)
+                                Dim r As ListViewItem = Row(f, key)
+                                Assert.NotNull(r)
+                                Assert.Equal(keyType, r.SubItems(2).Text)
+                                Assert.Equal(2, r.ImageIndex)
                             Next
-                            Dim folderRow As System.Windows.Forms.ListViewItem = Row(f, prog.Folder)
-                            Xunit.Assert.Equal(Lookup(892939341), folderRow.SubItems(2).Text)
-                            Xunit.Assert.Equal(0, folderRow.ImageIndex)
-                            Xunit.Assert.Equal(4, f._entryList.Items.Count)
-                            Xunit.Assert.Equal(4, f._entryList.CheckedItems.Count)
-                            Xunit.Assert.Equal(Lookup(892939646) & 4, f._statusLabel.Text)
-                            Dim all As System.Windows.Forms.CheckBox = DirectCast(Member(f, "chkSelectAll"), System.Windows.Forms.CheckBox)
+                            Dim folderRow As ListViewItem = Row(f, prog.Folder)
+                            Assert.Equal(Lookup(892939341), folderRow.SubItems(2).Text)
+                            Assert.Equal(0, folderRow.ImageIndex)
+                            Assert.Equal(4, f._entryList.Items.Count)
+                            Assert.Equal(4, f._entryList.CheckedItems.Count)
+                            Assert.Equal(Lookup(892939646) & 4, f._statusLabel.Text)
+                            Dim all As CheckBox = DirectCast(Member(f, "chkSelectAll"), CheckBox)
                             all.Checked = True
                             all.Checked = False
-                            Xunit.Assert.Equal(0, f._entryList.CheckedItems.Count)
+                            Assert.Equal(0, f._entryList.CheckedItems.Count)
                             all.Checked = True
-                            Xunit.Assert.Equal(4, f._entryList.CheckedItems.Count)
+                            Assert.Equal(4, f._entryList.CheckedItems.Count)
                         End Sub)
     End Sub
 
-    <Xunit.Fact>
+    <Fact>
     Public Sub Clear_deletes_the_checked_keys_and_the_list_and_status_follow()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
@@ -155,60 +149,60 @@ Public Class LeftoversTests
                             Row(f, prog.VendorKey).Checked = False
                             Row(f, prog.Folder).Checked = False
                             Click(f, "btnClear")
-                            Xunit.Assert.False(KeyExists(prog.OwnKey))
-                            Xunit.Assert.False(KeyExists(prog.EntryKey))
-                            Xunit.Assert.True(KeyExists(prog.VendorKey))
-                            Xunit.Assert.Null(Row(f, prog.OwnKey))
-                            Xunit.Assert.Null(Row(f, prog.EntryKey))
-                            Xunit.Assert.NotNull(Row(f, prog.VendorKey))
-                            Xunit.Assert.Equal(2, f._entryList.Items.Count)
-                            Xunit.Assert.Equal(Lookup(892939386), f._statusLabel.Text)
-                            Xunit.Assert.False(DirectCast(Member(f, "btnClear"), System.Windows.Forms.Button).Enabled)
+                            Assert.False(KeyExists(prog.OwnKey))
+                            Assert.False(KeyExists(prog.EntryKey))
+                            Assert.True(KeyExists(prog.VendorKey))
+                            Assert.Null(Row(f, prog.OwnKey))
+                            Assert.Null(Row(f, prog.EntryKey))
+                            Assert.NotNull(Row(f, prog.VendorKey))
+                            Assert.Equal(2, f._entryList.Items.Count)
+                            Assert.Equal(Lookup(892939386), f._statusLabel.Text)
+                            Assert.False(DirectCast(Member(f, "btnClear"), Button).Enabled)
                         End Sub)
     End Sub
 
-    <Xunit.Fact>
+    <Fact>
     Public Sub Cancel_in_the_progress_window_stops_the_clearing()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
                             Click(f, "btnRefresh")
                             Row(f, prog.Folder).Checked = False
                             Click(f, "btnClear")
-                            Xunit.Assert.True(KeyExists(prog.VendorKey))
-                            Xunit.Assert.NotNull(Row(f, prog.VendorKey))
-                            Xunit.Assert.NotEqual(Lookup(892939386), f._statusLabel.Text)
+                            Assert.True(KeyExists(prog.VendorKey))
+                            Assert.NotNull(Row(f, prog.VendorKey))
+                            Assert.NotEqual(Lookup(892939386), f._statusLabel.Text)
                         End Sub, cancelProgress:=True)
     End Sub
 
-    <Xunit.Fact>
+    <Fact>
     Public Sub Open_shows_the_selected_key_in_the_registry_editor()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
                             Click(f, "btnRefresh")
                             Row(f, prog.OwnKey).Selected = True
                             Click(f, "btnSearch")
-                            Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
-                                Xunit.Assert.Equal(prog.OwnKey, k.GetValue("LastKey"))
+                            Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
+                                Assert.Equal(prog.OwnKey, k.GetValue("LastKey"))
                             End Using
                         End Sub)
     End Sub
 
-    <Xunit.Fact>
+    <Fact>
     Public Sub Column_click_sorts_both_ways_and_Cancel_closes_the_window()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
                             Click(f, "btnRefresh")
-                            Dim texts As Func(Of String()) = Function() f._entryList.Items.Cast(Of System.Windows.Forms.ListViewItem)().Select(Function(i) i.Text).ToArray()
+                            Dim texts As Func(Of String()) = Function() f._entryList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
                             Dim sorted As String() = texts().OrderBy(Function(t) t, StringComparer.CurrentCultureIgnoreCase).ToArray()
                             Dim clickColumn As Reflection.MethodInfo = GetType(MainForm3).GetMethod("ColumnClicked", Flags)
-                            clickColumn.Invoke(f, New Object() {f._entryList, New System.Windows.Forms.ColumnClickEventArgs(0)})
+                            clickColumn.Invoke(f, New Object() {f._entryList, New ColumnClickEventArgs(0)})
                             Dim first As String() = texts()
-                            clickColumn.Invoke(f, New Object() {f._entryList, New System.Windows.Forms.ColumnClickEventArgs(0)})
+                            clickColumn.Invoke(f, New Object() {f._entryList, New ColumnClickEventArgs(0)})
                             Dim second As String() = texts()
-                            Xunit.Assert.True(first.SequenceEqual(sorted) OrElse first.SequenceEqual(sorted.Reverse()))
-                            Xunit.Assert.Equal(first.Reverse(), second)
+                            Assert.True(first.SequenceEqual(sorted) OrElse first.SequenceEqual(sorted.Reverse()))
+                            Assert.Equal(first.Reverse(), second)
                             Click(f, "btnCancel")
-                            Xunit.Assert.False(f.Visible)
+                            Assert.False(f.Visible)
                         End Sub)
     End Sub
 
