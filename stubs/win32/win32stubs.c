@@ -479,7 +479,7 @@ int32_t ConvertStringSidToSidA(const char *text, Sid **out)
         if (errno || v > 0xFFFFFFFFul) goto invalid;
         sub[count++] = (uint32_t)v;
     }
-    if (*p || count == 0) goto invalid;
+    if (*p) goto invalid;
     if (!(*out = new_sid(a, count, sub))) { errno = ERROR_GEN_FAILURE; return 0; }
     return 1;
 invalid:
