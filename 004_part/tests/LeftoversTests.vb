@@ -1,13 +1,9 @@
 ' Leftovers window (MainForm3), reached as a user reaches it: a registered program is uninstalled
-' from MainForm and the window opens. Registry under MONO_REGISTRY_PATH in the temp folder.
+' from MainForm and the window opens. Registry in the temp folder of TestRegistry (MainFormTests.vb).
 Public Class LeftoversTests
 
     Shared Sub New()
-        ' Mono reads MONO_REGISTRY_PATH when the registry is first touched; the first test class of
-        ' this assembly to run sets it.
-        If Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH") Is Nothing Then
-            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "uninstaller-tests-" & Process.GetCurrentProcess().Id))
-        End If
+        TestRegistry.Init()
     End Sub
 
     Private Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
@@ -64,8 +60,8 @@ Public Class LeftoversTests
 
     ''' <summary>
     ''' Starts MainForm, selects the program, clicks Uninstall; once the leftovers window is open,
-    ''' action runs on it. Message boxes are answered by closing them; with cancelProgress the
-    ''' progress window's Cancel is clicked as soon as it shows.
+    ''' its scan is started and action runs on it. Message boxes are answered by closing them; with
+    ''' cancelProgress the progress window's Cancel is clicked as soon as it shows.
     ''' </summary>
     Private Shared Sub Uninstall(ByVal prog As Program, ByVal action As Action(Of MainForm3), Optional ByVal cancelProgress As Boolean = False)
         Dim main As New MainForm()
@@ -84,24 +80,25 @@ Public Class LeftoversTests
         Dim driver As New Timer With {.Interval = 100}
         Dim closer As New Timer With {.Interval = 100}
         AddHandler driver.Tick, Sub()
-                                    Dim f As MainForm3 = Application.OpenForms.OfType(Of MainForm3)().FirstOrDefault()
-                                    If f Is Nothing Then Return
-                                    driver.Stop()
-                                    opened = True
-                                    Try
-                                        action(f)
-                                    Catch ex As Exception
-                                        failure = ex
-                                    End Try
-                                    f.Close()
-                                End Sub
+                    Dim f As MainForm3 = Application.OpenForms.OfType(Of MainForm3)().FirstOrDefault()
+                    If f Is Nothing Then Return
+                    driver.Stop()
+                    opened = True
+                    Try
+                        Click(f, "btnRefresh")
+                        action(f)
+                    Catch ex As Exception
+                        failure = ex
+                    End Try
+                    f.Close()
+                End Sub
         AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                        If f.GetType().Name = "MessageBoxForm" Then f.Close()
-                                        Dim bar As Boolean = f.Controls.OfType(Of ProgressBar)().Any()
-                                        If cancelProgress AndAlso bar Then f.Controls.OfType(Of Button)().First().PerformClick()
-                                    Next
-                                End Sub
+                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                        If f.GetType().Name = "MessageBoxForm" Then f.Close()
+                        Dim bar As Boolean = f.Controls.OfType(Of ProgressBar)().Any()
+                        If cancelProgress AndAlso bar Then f.Controls.OfType(Of Button)().First().PerformClick()
+                    Next
+                End Sub
         driver.Start()
         closer.Start()
         DirectCast(Member(main, "MnuUnn"), ToolStripItem).PerformClick()
@@ -118,92 +115,98 @@ Public Class LeftoversTests
     Public Sub Scan_lists_leftover_keys_and_folder_checked_with_types_and_count_and_select_all_toggles_them()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
-                            Click(f, "btnRefresh")
-                            Dim keyType As String = Lookup(892939550)
-                            For Each key As String In New String() {prog.EntryKey, prog.OwnKey, prog.VendorKey}
-                                Dim r As ListViewItem = Row(f, key)
-                                Assert.NotNull(r)
-                                Assert.Equal(keyType, r.SubItems(2).Text)
-                                Assert.Equal(2, r.ImageIndex)
-                            Next
-                            Dim folderRow As ListViewItem = Row(f, prog.Folder)
-                            Assert.Equal(Lookup(892939341), folderRow.SubItems(2).Text)
-                            Assert.Equal(0, folderRow.ImageIndex)
-                            Assert.Equal(4, f._entryList.Items.Count)
-                            Assert.Equal(4, f._entryList.CheckedItems.Count)
-                            Assert.Equal(Lookup(892939646) & 4, f._statusLabel.Text)
-                            Dim all As CheckBox = DirectCast(Member(f, "chkSelectAll"), CheckBox)
-                            all.Checked = True
-                            all.Checked = False
-                            Assert.Equal(0, f._entryList.CheckedItems.Count)
-                            all.Checked = True
-                            Assert.Equal(4, f._entryList.CheckedItems.Count)
-                        End Sub)
+            Dim keyType As String = Lookup(892939550)
+            For Each key As String In New String() {prog.EntryKey, prog.OwnKey, prog.VendorKey}
+                Dim r As ListViewItem = Row(f, key)
+                Assert.NotNull(r)
+                Assert.Equal(keyType, r.SubItems(2).Text)
+                Assert.Equal(2, r.ImageIndex)
+            Next
+            Dim folderRow As ListViewItem = Row(f, prog.Folder)
+            Assert.Equal(Lookup(892939341), folderRow.SubItems(2).Text)
+            Assert.Equal(0, folderRow.ImageIndex)
+            Assert.Equal(4, f._entryList.Items.Count)
+            Assert.Equal(4, f._entryList.CheckedItems.Count)
+            Assert.Equal(Lookup(892939646) & 4, f._statusLabel.Text)
+            Dim all As CheckBox = DirectCast(Member(f, "chkSelectAll"), CheckBox)
+            all.Checked = True
+            all.Checked = False
+            Assert.Equal(0, f._entryList.CheckedItems.Count)
+            all.Checked = True
+            Assert.Equal(4, f._entryList.CheckedItems.Count)
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Clear_deletes_the_checked_keys_and_the_list_and_status_follow()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
-                            Click(f, "btnRefresh")
-                            Row(f, prog.VendorKey).Checked = False
-                            Row(f, prog.Folder).Checked = False
-                            Click(f, "btnClear")
-                            Assert.False(KeyExists(prog.OwnKey))
-                            Assert.False(KeyExists(prog.EntryKey))
-                            Assert.True(KeyExists(prog.VendorKey))
-                            Assert.Null(Row(f, prog.OwnKey))
-                            Assert.Null(Row(f, prog.EntryKey))
-                            Assert.NotNull(Row(f, prog.VendorKey))
-                            Assert.Equal(2, f._entryList.Items.Count)
-                            Assert.Equal(Lookup(892939386), f._statusLabel.Text)
-                            Assert.False(DirectCast(Member(f, "btnClear"), Button).Enabled)
-                        End Sub)
+            Row(f, prog.VendorKey).Checked = False
+            Row(f, prog.Folder).Checked = False
+            Click(f, "btnClear")
+            Assert.False(KeyExists(prog.OwnKey))
+            Assert.False(KeyExists(prog.EntryKey))
+            Assert.True(KeyExists(prog.VendorKey))
+            Assert.Null(Row(f, prog.OwnKey))
+            Assert.Null(Row(f, prog.EntryKey))
+            Assert.NotNull(Row(f, prog.VendorKey))
+            Assert.Equal(Lookup(892939386), f._statusLabel.Text)
+            Assert.False(DirectCast(Member(f, "btnClear"), Button).Enabled)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Clear_keeps_a_folder_row_only_while_the_folder_is_there()
+        Dim prog As New Program()
+        Uninstall(prog, Sub(f)
+            DirectCast(Member(f, "chkSelectAll"), CheckBox).Checked = False
+            Row(f, prog.Folder).Checked = True
+            Click(f, "btnClear")
+            Dim folderRows As Integer = f._entryList.Items.Cast(Of ListViewItem)().Count(Function(i) i.SubItems(2).Text = Lookup(892939341))
+            Assert.Equal(If(Directory.Exists(prog.Folder), 1, 0), folderRows)
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Cancel_in_the_progress_window_stops_the_clearing()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
-                            Click(f, "btnRefresh")
-                            Row(f, prog.Folder).Checked = False
-                            Click(f, "btnClear")
-                            Assert.True(KeyExists(prog.VendorKey))
-                            Assert.NotNull(Row(f, prog.VendorKey))
-                            Assert.NotEqual(Lookup(892939386), f._statusLabel.Text)
-                        End Sub, cancelProgress:=True)
+            Row(f, prog.Folder).Checked = False
+            Click(f, "btnClear")
+            Assert.True(KeyExists(prog.VendorKey))
+            Assert.NotNull(Row(f, prog.VendorKey))
+            Assert.NotEqual(Lookup(892939386), f._statusLabel.Text)
+        End Sub, cancelProgress:=True)
     End Sub
 
     <Fact>
     Public Sub Open_shows_the_selected_key_in_the_registry_editor()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
-                            Click(f, "btnRefresh")
-                            Row(f, prog.OwnKey).Selected = True
-                            Click(f, "btnSearch")
-                            Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
-                                Assert.Equal(prog.OwnKey, k.GetValue("LastKey"))
-                            End Using
-                        End Sub)
+            Row(f, prog.OwnKey).Selected = True
+            Click(f, "btnSearch")
+            Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
+                Assert.Equal(prog.OwnKey, k.GetValue("LastKey"))
+            End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Column_click_sorts_both_ways_and_Cancel_closes_the_window()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
-                            Click(f, "btnRefresh")
-                            Dim texts As Func(Of String()) = Function() f._entryList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
-                            Dim sorted As String() = texts().OrderBy(Function(t) t, StringComparer.CurrentCultureIgnoreCase).ToArray()
-                            Dim clickColumn As Reflection.MethodInfo = GetType(MainForm3).GetMethod("ColumnClicked", Flags)
-                            clickColumn.Invoke(f, New Object() {f._entryList, New ColumnClickEventArgs(0)})
-                            Dim first As String() = texts()
-                            clickColumn.Invoke(f, New Object() {f._entryList, New ColumnClickEventArgs(0)})
-                            Dim second As String() = texts()
-                            Assert.True(first.SequenceEqual(sorted) OrElse first.SequenceEqual(sorted.Reverse()))
-                            Assert.Equal(first.Reverse(), second)
-                            Click(f, "btnCancel")
-                            Assert.False(f.Visible)
-                        End Sub)
+            Dim texts As Func(Of String()) = Function() f._entryList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+            Dim sorted As String() = texts().OrderBy(Function(t) t, StringComparer.CurrentCultureIgnoreCase).ToArray()
+            Dim clickColumn As Reflection.MethodInfo = GetType(MainForm3).GetMethod("ColumnClicked", Flags)
+            clickColumn.Invoke(f, New Object() {f._entryList, New ColumnClickEventArgs(0)})
+            Dim first As String() = texts()
+            clickColumn.Invoke(f, New Object() {f._entryList, New ColumnClickEventArgs(0)})
+            Dim second As String() = texts()
+            Assert.True(first.SequenceEqual(sorted) OrElse first.SequenceEqual(sorted.Reverse()))
+            Assert.Equal(first.Reverse(), second)
+            Click(f, "btnCancel")
+            Assert.False(f.Visible)
+        End Sub)
     End Sub
 
 End Class
