@@ -452,6 +452,7 @@ Partial Class MainForm
         Me.ItemList.FullRowSelect = True
         Me.ItemList.LargeImageList = Me.LargeImageList
         Me.ItemList.Location = New System.Drawing.Point(0, 23)
+        Me.ItemList.MultiSelect = False
         Me.ItemList.Name = ResourceStrings.LookupString(892943170)
         Me.ItemList.Size = New System.Drawing.Size(551, 491)
         Me.ItemList.SmallImageList = Me.SIZE16_ICONSMALLIMGLIST
