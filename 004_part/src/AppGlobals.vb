@@ -1,11 +1,11 @@
 ''' <summary>
-''' The author and addresses the About window shows and opens. No address is known here, so the
-''' links are empty and a click on them does nothing.
+''' The author and addresses the About window shows and opens: the company name, and the example
+''' address the About window's designer holds (UpdateUrl without its scheme, which the link adds).
 ''' </summary>
 Friend Module AppGlobals
 
     Friend ReadOnly mp_author As String = AppInfo.GetCompany()
-    Friend ReadOnly mp_homepage As String = String.Empty
-    Friend ReadOnly UpdateUrl As String = String.Empty
+    Friend ReadOnly UpdateUrl As String = "www.product-home.example"
+    Friend ReadOnly mp_homepage As String = "http://" & UpdateUrl
 
 End Module

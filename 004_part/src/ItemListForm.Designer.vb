@@ -127,10 +127,12 @@ Partial Class ItemListForm
         '
         'ColumnHead_Themename
         '
+        Me.ColumnHead_Themename.Text = "Column"
         Me.ColumnHead_Themename.Width = 140
         '
         'ColumnHead_Desc
         '
+        Me.ColumnHead_Desc.Text = "Value"
         Me.ColumnHead_Desc.Width = 290
         '
         'SaveandApply_bt

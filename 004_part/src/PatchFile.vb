@@ -47,6 +47,7 @@ Friend Module PatchFile
         parser.Parser.Configuration.AllowDuplicateKeys = True
         parser.Parser.Configuration.AllowDuplicateSections = True
         parser.Parser.Configuration.SkipInvalidLines = True
+        parser.Parser.Configuration.AssigmentSpacer = String.Empty
         Return parser
     End Function
 
