@@ -47,7 +47,7 @@ public sealed class FileUtils
     {
         di = new DirectoryInfo(path);
         string Attributes = di.Attributes.ToString();
-        if (Attributes.IndexOf("Hidden") != -1)
+        if (Attributes.IndexOf("ReadOnly") != -1)
         {
             return true;
         }
@@ -57,7 +57,7 @@ public sealed class FileUtils
     {
         di = new DirectoryInfo(path);
         string Attributes = di.Attributes.ToString();
-        if (Attributes.IndexOf("System") != -1)
+        if (Attributes.IndexOf("Hidden") != -1)
         {
             return true;
         }
@@ -66,7 +66,7 @@ public sealed class FileUtils
     public static bool IsFileHidden(string path)
     {
         string Attributes = File.GetAttributes(path).ToString();
-        if (Attributes.IndexOf("System") != -1)
+        if (Attributes.IndexOf("Hidden") != -1)
         {
             return true;
         }
@@ -116,7 +116,7 @@ public sealed class FileUtils
     public static bool IsDirectory(string path)
     {
         string Attributes = File.GetAttributes(path).ToString();
-        if (Attributes.IndexOf("System") == -1)
+        if (Attributes.IndexOf("Directory") == -1)
         {
             return false;
         }

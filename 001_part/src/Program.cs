@@ -19,6 +19,14 @@ static class Program
 		{
 			Application.EnableVisualStyles();
 			Application.SetCompatibleTextRenderingDefault(false);
+            // Settings saved at the last exit are read before the main form lists the drives.
+            try
+            {
+                FileHelper.LoadSettingFile();
+            }
+            catch
+            {
+            }
             Application.Run(new DuplicateFilesForm());
 
             // Settings are saved after the main form closes. A failure here is ignored so that it

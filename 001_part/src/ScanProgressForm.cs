@@ -47,18 +47,19 @@ public sealed class ScanProgressForm : Form
     }
 	/// <summary>
 	/// Runs on the worker thread. It first collects and hashes every file, then sorts and groups
-	/// them, then closes the dialog.
+	/// them, then closes the dialog. Controls are changed through Invoke, on the window's own
+	/// thread: under Mono a control changed by the worker while it paints corrupts memory.
 	/// </summary>
 	private void DeleteDupFiles()
 	{
 		this.GetPathFilesCache();
 
-		label2.Text = string.Empty;
+		this.Invoke((MethodInvoker)delegate { label2.Text = string.Empty; });
 		this.InitCountInfo();
 
 		this.FindFileDup();
 
-		Close();
+		this.Invoke((MethodInvoker)Close);
 	}
 
 	private void GetPathFilesCache()
@@ -132,7 +133,7 @@ public sealed class ScanProgressForm : Form
 																
 
 							this.bufferCount++;
-							lbinfo.Text = "Scaning: "+topFolder +" lookfor"+this.bufferCount+" Repeat files.";
+							this.Invoke((MethodInvoker)delegate { lbinfo.Text = "Scaning: "+topFolder +" lookfor"+this.bufferCount+" Repeat files."; });
 
 							System.Windows.Forms.Application.DoEvents();
 							System.Windows.Forms.Application.DoEvents();
@@ -202,8 +203,7 @@ public sealed class ScanProgressForm : Form
 		Color cDupCol = this.GetDupColor();
 
 		int itemcount = this.procFiles.GetDupFileItemCount();
-		this.progressBar1.Maximum = itemcount;
-		this.progressBar1.Visible = true;
+		this.Invoke((MethodInvoker)delegate { this.progressBar1.Maximum = itemcount; this.progressBar1.Visible = true; });
 
 		int preIndex =0;
 
@@ -213,7 +213,7 @@ public sealed class ScanProgressForm : Form
 		{
 			try
 			{
-				this.progressBar1.Value = i;
+				this.Invoke((MethodInvoker)delegate { this.progressBar1.Value = i; });
 				Application.DoEvents();
 
 				// FIRST 
@@ -293,6 +293,7 @@ public sealed class ScanProgressForm : Form
 
 	private void GetInfo()
 	{
+		if (InvokeRequired) { this.Invoke((MethodInvoker)GetInfo); return; }
 		string strInfo=string.Empty;
 		if(findDupFiles == 0)
 		{
@@ -329,6 +330,7 @@ public sealed class ScanProgressForm : Form
 	#endregion
 	private void InitCountInfo()
 	{			
+		if (InvokeRequired) { this.Invoke((MethodInvoker)InitCountInfo); return; }
 		lbinfo.Text = findDupFiles + "";
 	}
 
