@@ -11,7 +11,7 @@ using Xunit;
 
 /// <summary>
 /// Each test drives a DuplicateFilesForm and its dialogs; a timer answers the modal boxes.
-/// Two groups of equal content (a1/sub\a2, b1/b2) and one unique file lie in a temp folder.
+/// Two groups of equal content (a1 and sub/a2, b1 and b2) and one unique file lie in a temp folder.
 /// </summary>
 public class FinderTests : IDisposable
 {
