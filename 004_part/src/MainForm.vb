@@ -254,7 +254,7 @@ Partial Public NotInheritable Class MainForm
             CurrentItem = CurrentItem + 1
 
             ' Wraps to the top. With 5 items, CurrentItem goes 3, 4, then 5 becomes 0.
-            If CurrentItem = ItemList.Items.Count Then CurrentItem = 0
+            If CurrentItem >= ItemList.Items.Count Then CurrentItem = 0
 
             ' InStr returns a 1-based position, or 0 when not found, so any match counts as True.
             ' Both sides are lowered, so the search ignores case. An empty search text makes InStr
@@ -523,6 +523,9 @@ Partial Public NotInheritable Class MainForm
                                     & ItemList.SelectedItems(0).Text & ResourceStrings.LookupString(892941663) _
                                     & ItemList.SelectedItems(0).SubItems(3).Text
             ItemList.Focus()
+        Else
+            ' Nothing is selected, also when the code took the selection away: disables the actions.
+            undateButtonandStatusStrips()
         End If
 
         MnuUnn.Enabled = availableProgramOperations

@@ -220,8 +220,8 @@ Partial Public NotInheritable Class MainForm3
 
   Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
     Try
-      ' A double-click always goes to the registry editor, whatever the entry type.
-      NativeMethods.OpenRegEdit(_entryList.SelectedItems(0).Text, String.Empty)
+      ' A double-click opens the entry as the Open button does.
+      OpenRegEdit(sender, e)
     Catch
     End Try
   End Sub

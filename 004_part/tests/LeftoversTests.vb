@@ -192,6 +192,26 @@ Public Class LeftoversTests
     End Sub
 
     <Fact>
+    Public Sub Double_click_opens_a_key_row_in_the_registry_editor_and_not_a_folder_row()
+        Dim prog As New Program()
+        Uninstall(prog, Sub(f)
+            Dim doubleClick As Reflection.MethodInfo = GetType(Control).GetMethod("OnDoubleClick", Flags)
+            Dim lastKey As Func(Of Object) = Function()
+                                                 Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
+                                                     Return If(k Is Nothing, Nothing, k.GetValue("LastKey"))
+                                                 End Using
+                                             End Function
+            Row(f, prog.Folder).Selected = True
+            doubleClick.Invoke(f._entryList, New Object() {EventArgs.Empty})
+            Assert.NotEqual(prog.Folder, lastKey())
+            f._entryList.SelectedItems.Clear()
+            Row(f, prog.VendorKey).Selected = True
+            doubleClick.Invoke(f._entryList, New Object() {EventArgs.Empty})
+            Assert.Equal(prog.VendorKey, lastKey())
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Column_click_sorts_both_ways_and_Cancel_closes_the_window()
         Dim prog As New Program()
         Uninstall(prog, Sub(f)

@@ -186,7 +186,29 @@ Public Class MainFormTests
             Dim boxes As List(Of Form) = Answering(Sub() Click(form, "TtlSrchLink"), Function(f) DialogResult.OK)
             Assert.Equal(1, boxes.Count)
             Assert.Equal(0, form.ItemList.SelectedItems.Count)
+            AssertActionsOff(form)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub FindAfterTheLastMatchedRowIsRemovedWrapsToTheFirstMatch()
+        Register(Programs)
+        Using form As MainForm = Open()
+            Dim box As TextBox = DirectCast(Ctl(form, "TtlSerchTB"), TextBox)
+            box.Text = form.ItemList.Items(1).Text
+            Click(form, "TtlSrchLink")
+            Answering(Sub() Click(form, "MnuRemove"), Function(f) DialogResult.Yes)
+            box.Text = ""
+            Click(form, "TtlSrchLink")
+            Assert.True(form.ItemList.Items(0).Selected)
+        End Using
+    End Sub
+
+    ''' <summary>Toolbar Uninstall and Remove are off, as the code leaves them with nothing selected.</summary>
+    Private Shared Sub AssertActionsOff(ByVal form As MainForm)
+        Assert.False(DirectCast(Ctl(form, "MnuUnn"), ToolStripButton).Enabled)
+        Assert.False(DirectCast(Ctl(form, "MnuRemove"), ToolStripButton).Enabled)
+        Assert.Equal("892941043", form.StatusLabel.Text)
     End Sub
 
     <Fact>
@@ -199,6 +221,7 @@ Public Class MainFormTests
             Answering(Sub() Click(form, "MnuRemove"), Function(f) DialogResult.Yes)
             Assert.False(Exists("BetaApp"))
             Assert.Equal("Alpha Tool;", Names(form))
+            AssertActionsOff(form)
         End Using
     End Sub
 
@@ -215,6 +238,7 @@ Public Class MainFormTests
             Assert.True(File.Exists(marker))
             Assert.Contains(opened, Function(f) TypeOf f Is MainForm3)
             Assert.Equal("Alpha Tool;", Names(form))
+            AssertActionsOff(form)
         End Using
     End Sub
 
