@@ -20,6 +20,7 @@ public sealed class ExclusionsDialog : Form
         txtPaths.Multiline = true;
         txtPaths.ScrollBars = ScrollBars.Both;
         txtPaths.WordWrap = false;
+        txtPaths.AcceptsReturn = true;
         txtPaths.SetBounds(12, 36, 360, 144);
         btnOk.Name = "btnOk";
         btnOk.Text = "OK";
