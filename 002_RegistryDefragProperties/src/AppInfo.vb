@@ -49,12 +49,15 @@ Public NotInheritable Class AppInfo
         Return Process.GetCurrentProcess.ProcessName
     End Function
 
+    ' Held for the life of the process, so the name stays taken after a garbage collection.
+    Private Shared mutex As System.Threading.Mutex
+
     Public Shared Function IsFirstInstance() As Boolean
         'A Mutex is a synchronization object used to synchronize the access to a shared resource. 
         Dim createdNew As Boolean
         ' The name comes from the process name in the Global namespace, so copies in other
         ' sessions share it, but a renamed executable does not.
-        Dim mutex As New System.Threading.Mutex(False, "Global\" + GetProcessName(), createdNew)
+        mutex = New System.Threading.Mutex(False, "Global\" + GetProcessName(), createdNew)
 
         If createdNew Then Return True Else Return False
     End Function

@@ -99,7 +99,7 @@ End Class
 
 Public NotInheritable Class SidHelper
 
-    Declare Auto Function AllocateAndInitializeSid Lib "advapi32.dll" (ByRef pIdentifierAuthority As SidAuthority, ByVal nSubAuthorityCount As Byte, ByVal nSubAuthority0 As Integer, ByVal nSubAuthority1 As Integer, ByVal nSubAuthority2 As Integer, ByVal nSubAuthority3 As Integer, ByVal nSubAuthority4 As Integer, ByVal nSubAuthority5 As Integer, ByVal nSubAuthority6 As Integer, ByVal nSubAuthority7 As Integer, ByRef pSid As Integer) As Integer
+    Declare Auto Function AllocateAndInitializeSid Lib "advapi32.dll" (ByRef pIdentifierAuthority As SidAuthority, ByVal nSubAuthorityCount As Byte, ByVal nSubAuthority0 As Integer, ByVal nSubAuthority1 As Integer, ByVal nSubAuthority2 As Integer, ByVal nSubAuthority3 As Integer, ByVal nSubAuthority4 As Integer, ByVal nSubAuthority5 As Integer, ByVal nSubAuthority6 As Integer, ByVal nSubAuthority7 As Integer, ByRef pSid As IntPtr) As Integer
 
 
     <Runtime.InteropServices.DllImport("advapi32.dll", CharSet:=Runtime.InteropServices.CharSet.Auto, SetLastError:=True)> _
@@ -187,15 +187,15 @@ Public NotInheritable Class SidHelper
             subAuthorities(i) = Convert.ToInt32(st(i + 3), 10) '10 designates this as a decimal number
         Next
 
-        Dim pSid As Integer = 0
-        If AllocateAndInitializeSid(sia, cSubAuthorities, subAuthorities(0), subAuthorities(0), subAuthorities(0), subAuthorities(0), subAuthorities(0), subAuthorities(0), subAuthorities(0), subAuthorities(0), pSid) = 0 Then
+        Dim pSid As IntPtr = IntPtr.Zero
+        If AllocateAndInitializeSid(sia, cSubAuthorities, subAuthorities(0), subAuthorities(1), subAuthorities(2), subAuthorities(3), subAuthorities(4), subAuthorities(5), subAuthorities(6), subAuthorities(7), pSid) = 0 Then
             Throw New Exception("SID structure could not be allocated")
         End If
 
         Dim ConvertedStringSid As String = "" 'DEBUG: just for debug
-        ConvertSidToStringSid(New IntPtr(pSid), ConvertedStringSid)
+        ConvertSidToStringSid(pSid, ConvertedStringSid)
 
-        Return New IntPtr(pSid)
+        Return pSid
     End Function
 
     ''' <summary>

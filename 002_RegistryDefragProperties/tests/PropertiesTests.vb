@@ -37,9 +37,16 @@ Public Class PropertiesTests
         Assert.Contains("revision 2", ex.InnerException.Message)
     End Sub
 
+    ' The first call's mutex is kept, so a collection in between does not free its name.
     <Fact>
     Public Sub IsFirstInstance_TrueOnlyForTheFirstCall()
-        Assert.True(AppInfo.IsFirstInstance())
+        Dim first As Boolean
+        Dim t As New Threading.Thread(Sub() first = AppInfo.IsFirstInstance())
+        t.Start()
+        t.Join()
+        Assert.True(first)
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Assert.False(AppInfo.IsFirstInstance())
     End Sub
 

@@ -430,7 +430,7 @@ static Sid *new_sid(uint64_t authority, int count, const uint32_t *sub)
 
 int32_t AllocateAndInitializeSid(const uint8_t *authority, uint8_t count,
     uint32_t s0, uint32_t s1, uint32_t s2, uint32_t s3, uint32_t s4, uint32_t s5, uint32_t s6, uint32_t s7,
-    int32_t *out)
+    Sid **out)
 {
     uint32_t sub[8] = { s0, s1, s2, s3, s4, s5, s6, s7 };
     uint64_t v = 0;
@@ -439,8 +439,7 @@ int32_t AllocateAndInitializeSid(const uint8_t *authority, uint8_t count,
     if (!authority || !out || count < 1 || count > 8) { errno = ERROR_INVALID_PARAMETER; return 0; }
     for (i = 0; i < 6; i++) v = (v << 8) | authority[i];
     if (!(sid = new_sid(v, count, sub))) { errno = ERROR_GEN_FAILURE; return 0; }
-    /* The caller declares the out slot as a 32-bit Integer: it receives the pointer's low half. */
-    *out = (int32_t)(intptr_t)sid;
+    *out = sid;
     return 1;
 }
 
