@@ -43,6 +43,7 @@ Public NotInheritable Class CheckListForm
     Private Sub AppBarcodeOk_Click(ByVal sender As Object, ByVal e As EventArgs)
         BCAdd = New OptionsDialog()
         BCAdd.ShowDialog()
+        BCAdd.Dispose()
     End Sub
 
     Private Sub CheckListForm_Load(ByVal sender As Object, ByVal e As EventArgs)

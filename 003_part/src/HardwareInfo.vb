@@ -12,16 +12,19 @@ Public NotInheritable Class HardwareInfo
 
         Try
 
-            Dim Searcher = New ManagementObjectSearcher("select ProcessorID from Win32_processor")
+            Using Searcher = New ManagementObjectSearcher("select ProcessorID from Win32_processor")
+                Using Collection As ManagementObjectCollection = Searcher.[Get]()
 
-            For Each WmiObj As ManagementObject In Searcher.Get
+                    For Each WmiObj As ManagementObject In Collection
 
-                ' With several processors, only the first one enumerated is reported.
-                If WmiObj("ProcessorID") IsNot Nothing Then
-                    Return WmiObj("ProcessorID").ToString
-                End If
+                        ' With several processors, only the first one enumerated is reported.
+                        If WmiObj("ProcessorID") IsNot Nothing Then
+                            Return WmiObj("ProcessorID").ToString
+                        End If
 
-            Next
+                    Next
+                End Using
+            End Using
 
         Catch : End Try
 
@@ -79,11 +82,13 @@ Public NotInheritable Class HardwareInfo
 
             ' With several disks, the result follows WMI enumeration order.
             Using Searcher = New ManagementObjectSearcher("SELECT * FROM Win32_DiskDrive")
-                For Each WmiObj As ManagementObject In Searcher.Get
-                    If WmiObj("SerialNumber") IsNot Nothing Then
-                        Return WmiObj("SerialNumber").ToString
-                    End If
-                Next
+                Using Collection As ManagementObjectCollection = Searcher.[Get]()
+                    For Each WmiObj As ManagementObject In Collection
+                        If WmiObj("SerialNumber") IsNot Nothing Then
+                            Return WmiObj("SerialNumber").ToString
+                        End If
+                    Next
+                End Using
             End Using
 
         Catch : End Try

@@ -13,31 +13,33 @@ Public NotInheritable Class ProcessHelper
 
         Try
 
-            Dim SerialDataProcess As New Process()
-            SerialDataProcess.StartInfo.UseShellExecute = False
-            SerialDataProcess.StartInfo.RedirectStandardOutput = True
-            SerialDataProcess.StartInfo.CreateNoWindow = True
-            SerialDataProcess.StartInfo.FileName = "cmd.exe"
-            SerialDataProcess.StartInfo.Arguments = "/c ping " & ServerAdress & " -n 1"
-            SerialDataProcess.Start()
-            Dim SerialDataReader As StreamReader = SerialDataProcess.StandardOutput
-            Dim SerialDataLine As String
-            Dim SerialDataReady As Byte = 0
-            ' Returns the text between the first and second colon of the third line that contains
-            ' "time", ignoring case. A line without a colon throws and ends as empty.
-            Do While SerialDataReader.EndOfStream = False
-                SerialDataLine = SerialDataReader.ReadLine
-                If SerialDataLine.ToLower.Contains("time") Then
-                    SerialDataReady += 1
-                    If SerialDataReady = 3 Then
-                        Dim SerialDataFinalResult() As String = SerialDataLine.Split(":")
-                        Dim TimeResult As String = SerialDataFinalResult(1)
-                        Return TimeResult.ToString
+            ' Disposing the process at End Using also closes its output reader, on every exit.
+            Using SerialDataProcess As New Process()
+                SerialDataProcess.StartInfo.UseShellExecute = False
+                SerialDataProcess.StartInfo.RedirectStandardOutput = True
+                SerialDataProcess.StartInfo.CreateNoWindow = True
+                SerialDataProcess.StartInfo.FileName = "cmd.exe"
+                SerialDataProcess.StartInfo.Arguments = "/c ping " & ServerAdress & " -n 1"
+                SerialDataProcess.Start()
+                Dim SerialDataReader As StreamReader = SerialDataProcess.StandardOutput
+                Dim SerialDataLine As String
+                Dim SerialDataReady As Byte = 0
+                ' Returns the text between the first and second colon of the third line that contains
+                ' "time", ignoring case. A line without a colon throws and ends as empty.
+                Do While SerialDataReader.EndOfStream = False
+                    SerialDataLine = SerialDataReader.ReadLine
+                    If SerialDataLine.ToLower.Contains("time") Then
+                        SerialDataReady += 1
+                        If SerialDataReady = 3 Then
+                            Dim SerialDataFinalResult() As String = SerialDataLine.Split(":")
+                            Dim TimeResult As String = SerialDataFinalResult(1)
+                            Return TimeResult.ToString
+                        End If
                     End If
-                End If
-            Loop
-            SerialDataReader.Close()
-            SerialDataProcess.Close()
+                Loop
+                SerialDataReader.Close()
+                SerialDataProcess.Close()
+            End Using
         Catch
         End Try
 
