@@ -95,7 +95,9 @@ Module FileDialogHelper
             ' OpenSubKey returns Nothing for a missing key; the resulting exception is caught and
             ' an empty string is returned. This key path must stay the same as the one in
             ' SaveLastDirectory.
-            Return CStr(Registry.CurrentUser.OpenSubKey(ResourceStrings.LookupString(892928032) & AppRegistry.CompanyName & ResourceStrings.LookupString(892937726) & AppRegistry.ProductName).GetValue(ResourceStrings.LookupString(892928208), String.Empty))
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(ResourceStrings.LookupString(892928032) & AppRegistry.CompanyName & ResourceStrings.LookupString(892937726) & AppRegistry.ProductName)
+                Return CStr(key.GetValue(ResourceStrings.LookupString(892928208), String.Empty))
+            End Using
         Catch ex As Exception
         End Try
         Return String.Empty
@@ -103,7 +105,9 @@ Module FileDialogHelper
 
     Private Sub SaveLastDirectory(ByVal directoryPath As String)
         Try
-            Registry.CurrentUser.CreateSubKey(ResourceStrings.LookupString(892928032) & AppRegistry.CompanyName & ResourceStrings.LookupString(892937726) & AppRegistry.ProductName).SetValue(ResourceStrings.LookupString(892928208), directoryPath)
+            Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(ResourceStrings.LookupString(892928032) & AppRegistry.CompanyName & ResourceStrings.LookupString(892937726) & AppRegistry.ProductName)
+                key.SetValue(ResourceStrings.LookupString(892928208), directoryPath)
+            End Using
         Catch ex As Exception
         End Try
     End Sub

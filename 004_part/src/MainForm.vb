@@ -255,6 +255,8 @@ Partial Public NotInheritable Class MainForm
 
             ' Wraps to the top. With 5 items, CurrentItem goes 3, 4, then 5 becomes 0.
             If CurrentItem >= ItemList.Items.Count Then CurrentItem = 0
+            ' An empty list has no item 0: it goes on to the message that nothing matches.
+            If ItemList.Items.Count = 0 Then Exit For
 
             ' InStr returns a 1-based position, or 0 when not found, so any match counts as True.
             ' Both sides are lowered, so the search ignores case. An empty search text makes InStr

@@ -89,16 +89,17 @@ Partial Public NotInheritable Class MainForm3
     _entryList.BeginUpdate()
     Dim lx As Byte = 0
     LVItemIF = 0
+    ' Taken before the walk: CheckedItems shrinks as items are removed, while LVItemIF keeps rising.
+    Dim LVItemsTotal As Integer = LVItems.Count * 2
     ' The list is walked twice (lx 0 and 1), and the progress total is Count * 2 to match. Errors
     ' are silent on the first pass and shown only on the second, so a failed item gets a retry
     ' before the user hears of it.
     Do
       For Each itm As ListViewItem In LVItems
-        ' A True return ends the whole operation at once; items already handled stay removed.
-        If obj.UpdateProgressFull(LVItemIF, LVItems.Count * 2, LookupString(892938450) & itm.Text) Then
-          obj.Dispose()
-          _entryList.EndUpdate()
-          Exit Sub
+        ' A True return ends the whole operation at once; items already handled stay removed. The
+        ' code after the loop closes the dialog, repaints the list and updates status and buttons.
+        If obj.UpdateProgressFull(LVItemIF, LVItemsTotal, LookupString(892938450) & itm.Text) Then
+          Exit Do
         End If
         Select Case itm.SubItems(2).Text
           Case LookupString(892939550)

@@ -15,9 +15,10 @@ Partial Public NotInheritable Class ProgressDialog
     Private _line2 As String = String.Empty
     Private _line3 As String = String.Empty
     ''' <summary>
-    ''' Decimal.MaxValue until a total is set, so progress reported before then stays near zero.
+    ''' UInt64.MaxValue, the largest total the dialog takes, until a total is set, so progress
+    ''' reported before then stays near zero.
     ''' </summary>
-    Private _total As Decimal = Decimal.MaxValue
+    Private _total As Decimal = UInt64.MaxValue
     Private _animation As DialogAnimation = DialogAnimation.DeleteFile
     Private _showTimeRemaining As Boolean = True
 
@@ -62,6 +63,7 @@ Partial Public NotInheritable Class ProgressDialog
     Public Sub Dispose() Implements System.IDisposable.Dispose
         If _libraryHandle <> 0 Then
             FreeLibrary(_libraryHandle)
+            _libraryHandle = 0
         End If
         If _dialog IsNot Nothing Then
             Try
@@ -70,6 +72,7 @@ Partial Public NotInheritable Class ProgressDialog
                 If System.Runtime.InteropServices.Marshal.IsComObject(_dialog) Then
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(_dialog)
                 End If
+                _dialog = Nothing
             End Try
         End If
     End Sub
@@ -117,7 +120,7 @@ Partial Public NotInheritable Class ProgressDialog
         ' PROGDLG_AUTOTIME lets the shell estimate the remaining time.
         Dim flags As VBProgressDialog.PROGDLG_FLAGS = VBProgressDialog.PROGDLG_FLAGS.PROGDLG_MODAL Or VBProgressDialog.PROGDLG_FLAGS.PROGDLG_AUTOTIME Or VBProgressDialog.PROGDLG_FLAGS.PROGDLG_NOMINIMIZE
         If Not _showTimeRemaining Then
-            flags = flags Or VBProgressDialog.PROGDLG_FLAGS.PROGDLG_NOPROGRESSBAR
+            flags = flags Or VBProgressDialog.PROGDLG_FLAGS.PROGDLG_NOTIME
         End If
         SetTotal(total)
         ' Total, title and first line are set before the dialog is shown, and the current

@@ -72,10 +72,11 @@ Public NotInheritable Class ShellFileOperation
         _operation.Aborted = True
         _operation.[Function] = 3
         _operation.SourcePath = path
+        ' 1104 and 1108 add FOF_ALLOWUNDO (0x40), which sends the file to the recycle bin.
         If showProgress Then
-            _operation.Flags = 1040
+            _operation.Flags = 1104
         Else
-            _operation.Flags = 1044
+            _operation.Flags = 1108
         End If
         Return CShort(SHFileOperation(_operation))
     End Function

@@ -175,8 +175,23 @@ Public Class LeftoversTests
             Click(f, "btnClear")
             Assert.True(KeyExists(prog.VendorKey))
             Assert.NotNull(Row(f, prog.VendorKey))
-            Assert.NotEqual(Lookup(892939386), f._statusLabel.Text)
+            Assert.Equal(f._entryList.CheckedItems.Count & Lookup(892939279), f._statusLabel.Text)
         End Sub, cancelProgress:=True)
+    End Sub
+
+    ' The clearing's progress window: progress reported before a total is set is taken, and
+    ' turning off the time left hides the estimate, not the bar.
+    <Fact>
+    Public Sub Progress_window_takes_progress_before_a_total_and_hides_only_the_time_left()
+        Using dialog As New ProgressDialog()
+            dialog.SetShowTimeRemaining(False)
+            dialog.StartProgress(0, "title", "line")
+            Assert.False(dialog.UpdateProgress(1))
+            dialog.UpdateProgressWithTotal(1, 2)
+            Dim window As Form = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Controls.OfType(Of ProgressBar)().Any())
+            Assert.True(window.Controls.OfType(Of ProgressBar)().Single().Visible)
+            Assert.Equal("", window.Controls.OfType(Of Label)().ElementAt(2).Text)
+        End Using
     End Sub
 
     <Fact>

@@ -201,6 +201,11 @@ Public Class MainFormTests
             box.Text = ""
             Click(form, "TtlSrchLink")
             Assert.True(form.ItemList.Items(0).Selected)
+
+            ' With the last entry removed too, a find on the empty list tells that nothing matches.
+            Answering(Sub() Click(form, "MnuRemove"), Function(f) DialogResult.Yes)
+            Assert.Equal(0, form.ItemList.Items.Count)
+            Assert.Equal(1, Answering(Sub() Click(form, "TtlSrchLink"), Function(f) DialogResult.OK).Count)
         End Using
     End Sub
 

@@ -8,6 +8,7 @@
 Public Enum PROGDLG_FLAGS
     PROGDLG_MODAL = 1
     PROGDLG_AUTOTIME = 2
+    PROGDLG_NOTIME = 4
     PROGDLG_NOMINIMIZE = 8
     PROGDLG_NOPROGRESSBAR = 16
 End Enum
@@ -22,7 +23,7 @@ Public Interface IProgressDialog
     Sub SetTitle(ByVal pwzTitle As String)
     Sub SetAnimation(ByVal hInstAnimation As Integer, ByVal idAnimation As Short)
     Function HasUserCancelled() As Integer
-    Sub SetProgress64(ByVal ullCompleted As Decimal, ByVal ullTotal As Decimal)
+    Sub SetProgress64(ByVal ullCompleted As ULong, ByVal ullTotal As ULong)
     Sub SetLine(ByVal dwLineNum As Integer, ByVal pwzString As String, ByVal fCompactPath As Integer, ByVal pvResevered As IntPtr)
     Sub SetCancelMsg(ByVal pwzCancelMsg As String, ByVal pvResevered As IntPtr)
     Sub Timer(ByVal dwTimerAction As PDTIMER_FLAGS, ByVal pvResevered As IntPtr)
@@ -95,13 +96,16 @@ Public Class ProgressDialogClass
         Return If(_cancelled, 1, 0)
     End Function
 
-    Public Sub SetProgress64(ByVal ullCompleted As Decimal, ByVal ullTotal As Decimal) Implements IProgressDialog.SetProgress64
-        If ullTotal <= 0 Then Return
-        _bar.Value = CInt(Math.Max(0D, Math.Min(1D, ullCompleted / ullTotal)) * _bar.Maximum)
-        ' With PROGDLG_AUTOTIME the third line estimates the time left from the time spent so far.
-        If (_flags And PROGDLG_FLAGS.PROGDLG_AUTOTIME) <> 0 AndAlso ullCompleted > 0 Then
+    Public Sub SetProgress64(ByVal ullCompleted As ULong, ByVal ullTotal As ULong) Implements IProgressDialog.SetProgress64
+        If ullTotal = 0 Then Return
+        _bar.Value = CInt(Math.Min(1.0, ullCompleted / ullTotal) * _bar.Maximum)
+        ' With PROGDLG_AUTOTIME, unless PROGDLG_NOTIME, the third line estimates the time left
+        ' from the time spent so far.
+        If (_flags And PROGDLG_FLAGS.PROGDLG_AUTOTIME) <> 0 AndAlso (_flags And PROGDLG_FLAGS.PROGDLG_NOTIME) = 0 AndAlso ullCompleted > 0 Then
             Dim spent As Double = (DateTime.Now - _started).TotalSeconds
-            _lines(2).Text = TimeSpan.FromSeconds(Math.Round(spent * CDbl((ullTotal - ullCompleted) / ullCompleted))).ToString()
+            Dim left As Double = Math.Round(spent * Math.Max(0.0, CDbl(ullTotal) - CDbl(ullCompleted)) / ullCompleted)
+            ' An estimate past what a TimeSpan holds (a total still unset) leaves the line empty.
+            _lines(2).Text = If(left < 1.0E+9, TimeSpan.FromSeconds(left).ToString(), "")
         End If
     End Sub
 
