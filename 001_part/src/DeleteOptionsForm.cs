@@ -176,6 +176,8 @@ public sealed class DeleteOptionsForm : Form
             // An empty path falls back to a FoundDataBack folder next to the executable.
             textBox2.Text = Application.StartupPath + "\\FoundDataBack";               
         }
+        // A choice that was already checked raised no change: the path box follows it here.
+        CheckedChanged(this, EventArgs.Empty);
     }
 
     private void OnCreateForm(object sender, EventArgs e)

@@ -605,6 +605,8 @@ public sealed class DuplicateFilesForm : Form
         // saved selection and must not rewrite FinderSettings.Drives halfway through.
         loadingDrives = true;
         foundFilesTreeListView.Items.Clear();
+        // The icons of the previous listing go with its items.
+        smallImages.Images.Clear();
         foundFilesTreeListView.BeginUpdate();
         foreach (DriveInfo drive in DriveInfo.GetDrives())
         {
@@ -630,6 +632,8 @@ public sealed class DuplicateFilesForm : Form
                         // the drive is still listed without one.
                         System.Drawing.Icon driveIcon = IconLoader.GetIcon(columns[0], IconLoader.IconSize.Small, string.Empty);
                         smallImages.Images.Add(driveIcon);
+                        // The image list keeps its own copy.
+                        driveIcon.Dispose();
                         item.ImageIndex = smallImages.Images.Count - 1;
                     }
                     catch
@@ -826,17 +830,17 @@ public sealed class DuplicateFilesForm : Form
                             return;
                         }
                         string path = file.FullPath;
+                        // Only a zero return removes the row and raises deletedCount; a file
+                        // that failed keeps its row.
                         if (FileOperations.DeleteFile(ref path, false) == 0)
                         {
                             deletedCount++;
+                            RemoveRow(file);
                         }
                     }
                     catch
                     {
                     }
-                    // The row leaves the grid whatever the call returned or threw. Only zero
-                    // returns raise deletedCount.
-                    RemoveRow(file);
                     statusLabel.Text = deletedCount + StringTable.Get(1936319113);
                     processed++;
                     Application.DoEvents();
@@ -872,12 +876,12 @@ public sealed class DuplicateFilesForm : Form
                         if (FileOperations.RecycleFile(ref path, false) == 0)
                         {
                             deletedCount++;
+                            RemoveRow(file);
                         }
                     }
                     catch
                     {
                     }
-                    RemoveRow(file);
                     statusLabel.Text = deletedCount + StringTable.Get(1936319113);
                     processed++;
                     Application.DoEvents();
@@ -885,8 +889,8 @@ public sealed class DuplicateFilesForm : Form
             }
             else if (settings.DeleteType == DuplicateFilesFinder.DupDeleteType.MoveToFolder)
             {
-                // An empty target folder is replaced by a default under the startup path, and that
-                // value is written back into the settings.
+                // An empty target folder, or one that cannot be created, is replaced by a default
+                // under the startup path, and that value is written back into the settings.
                 if (settings.ExcludedPattern == string.Empty)
                 {
                     settings.ExcludedPattern = Application.StartupPath + StringTable.Get(1936324219);
@@ -899,7 +903,8 @@ public sealed class DuplicateFilesForm : Form
                     }
                     catch
                     {
-                        Directory.CreateDirectory(Application.StartupPath + StringTable.Get(1936324219));
+                        settings.ExcludedPattern = Application.StartupPath + StringTable.Get(1936324219);
+                        Directory.CreateDirectory(settings.ExcludedPattern);
                     }
                 }
                 progress.SetAnimation(ProgressDialog.DialogAnimation.FileMove);
@@ -922,12 +927,12 @@ public sealed class DuplicateFilesForm : Form
                         if (FileOperations.MoveFile(file.FullPath, settings.ExcludedPattern, false, true) == 0)
                         {
                             deletedCount++;
+                            RemoveRow(file);
                         }
                     }
                     catch
                     {
                     }
-                    RemoveRow(file);
                     Application.DoEvents();
                     statusLabel.Text = deletedCount + StringTable.Get(1936319113);
                     processed++;
@@ -1047,7 +1052,10 @@ public sealed class DuplicateFilesForm : Form
             deletedCount = 0L;
             statusLabel.Text = StringTable.Get(1936319310);
             resultsGrid.Rows.Clear();
-            new ScanProgressForm().ShowDialog(this);
+            using (ScanProgressForm scan = new ScanProgressForm())
+            {
+                scan.ShowDialog(this);
+            }
             UpdateButtons();
         }
         catch (Exception ex)
@@ -1123,6 +1131,7 @@ public sealed class DuplicateFilesForm : Form
     {
         AboutForm dialog = new AboutForm();
         dialog.ShowDialog(this);
+        dialog.Dispose();
     }
 
     private void lnkDirectory_Click(object sender, LinkLabelLinkClickedEventArgs e)
@@ -1137,7 +1146,10 @@ public sealed class DuplicateFilesForm : Form
             deletedCount = 0L;
             statusLabel.Text = StringTable.Get(1936319310);
             resultsGrid.Rows.Clear();
-            new ScanProgressForm().ShowDialog(this);
+            using (ScanProgressForm scan = new ScanProgressForm())
+            {
+                scan.ShowDialog(this);
+            }
             FinderSettings.Instance.Drives = savedDrives;
             UpdateButtons();
         }
@@ -1268,18 +1280,21 @@ public sealed class DuplicateFilesForm : Form
     {
         DeleteOptionsForm dialog = new DeleteOptionsForm();
         dialog.ShowDialog(this);
+        dialog.Dispose();
     }
 
     private void menuFilter_Click(object sender, EventArgs e)
     {
         FilterDialog dialog = new FilterDialog();
         dialog.ShowDialog(this);
+        dialog.Dispose();
     }
 
     private void menuExclusions_Click(object sender, EventArgs e)
     {
         ExclusionsDialog dialog = new ExclusionsDialog();
         dialog.ShowDialog(this);
+        dialog.Dispose();
     }
 
     /// <summary>

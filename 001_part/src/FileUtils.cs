@@ -73,13 +73,14 @@ public sealed class FileUtils
         return false;
     }
     /// <summary>
-    /// True only for an exact, case-sensitive match on the name without its extension. For example,
-    /// "pagefile.sys" matches but "PAGEFILE.SYS" does not.
+    /// True only for an exact, case-sensitive match on the name without its extension, or for
+    /// "$RECYCLE.BIN" on the whole name. For example, "pagefile.sys" matches but "PAGEFILE.SYS"
+    /// does not.
     /// </summary>
     public static bool IsIgnoredFileName(string path)
     {
         string sFileName = Path.GetFileNameWithoutExtension(path);
-        if (sFileName == "$Extend" || sFileName == "$RECYCLE.BIN" ||               
+        if (sFileName == "$Extend" || Path.GetFileName(path) == "$RECYCLE.BIN" ||               
             sFileName =="$MFT"  || sFileName == "$LogFile" ||
             sFileName =="pagefile")
         {

@@ -541,7 +541,8 @@ public sealed class ScanProgressForm : Form
 			try
 			{
 				// Waits at most 3 seconds for the worker to end, then reports the count found so
-				// far.
+				// far. A paused worker is resumed first, since a suspended thread cannot be aborted.
+				SetPaused(false);
 				searchThread.Abort();                   
 				searchThread.Join(3000);
 			}

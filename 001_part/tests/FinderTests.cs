@@ -199,39 +199,55 @@ public class FinderTests : IDisposable
         Assert.Equal(new[] { true, false, false, false }, Checks());
     }
 
-    void DeleteChecked(DupDeleteType type, params Func<Form, bool>[] steps)
+    /// <summary>
+    /// Searches and deletes the checked copies by type. A copy named by missing is removed first,
+    /// so its delete fails and its row stays.
+    /// </summary>
+    void DeleteChecked(DupDeleteType type, string missing, params Func<Form, bool>[] steps)
     {
         Write("sub/a2.txt", "alpha"); Write("b2.dat", "bravo");
         Search(dir);
         FinderSettings.Instance.DeleteType = type;
         List<string> gone = Grid.Rows.Cast<DataGridViewRow>().Where(r => (bool)r.Cells[0].Value).Select(r => (string)r.Cells[2].Value).ToList();
+        int failed = missing == null ? 0 : 1;
+        if (missing != null) File.Delete(Path.Combine(dir, missing));
         List<Func<Form, bool>> all = new List<Func<Form, bool>> { Press("Yes") };
         if (!ElevationChecker.IsElevated()) all.Add(Press("OK"));
         all.AddRange(steps);
         all.Add(Press("OK"));
         Run(() => Click("menuDeleteSelected"), all.ToArray());
-        Assert.Equal(2, Grid.Rows.Count);
-        Assert.All(Checks(), Assert.False);
+        Assert.Equal(2 + failed, Grid.Rows.Count);
+        Assert.Equal(failed, Checks().Count(c => c));
         Assert.All(gone, p => Assert.False(File.Exists(p)));
-        Assert.Equal("193631929121936319278", form.statusLabel.Text);
+        Assert.Equal("1936319291" + (2 - failed) + "1936319278", form.statusLabel.Text);
     }
 
     [Fact]
     public void D6_DeleteRecycleAndMove()
     {
-        DeleteChecked(DupDeleteType.Delete);
+        DeleteChecked(DupDeleteType.Delete, null);
+        DeleteChecked(DupDeleteType.Delete, "b2.dat");
 
         string trash = dir + "trash";
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", trash);
-        DeleteChecked(DupDeleteType.RecycleBin, Press("No"));
+        DeleteChecked(DupDeleteType.RecycleBin, null, Press("No"));
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", null);
         Assert.Equal(2, Directory.GetFiles(Path.Combine(trash, "Trash", "files")).Length);
         Directory.Delete(trash, true);
 
         FinderSettings.Instance.ExcludedPattern = dir + "moved";
-        DeleteChecked(DupDeleteType.MoveToFolder);
+        DeleteChecked(DupDeleteType.MoveToFolder, null);
         Assert.Equal(2, Directory.GetFiles(dir + "moved").Length);
         Directory.Delete(dir + "moved", true);
+
+        // A target folder that cannot be made (under a file) gives way to the default folder,
+        // and the settings follow it.
+        string fallback = Application.StartupPath + "1936324219";
+        FinderSettings.Instance.ExcludedPattern = Path.Combine(dir, "a1.txt", "moved");
+        DeleteChecked(DupDeleteType.MoveToFolder, null);
+        Assert.Equal(fallback, FinderSettings.Instance.ExcludedPattern);
+        Assert.Equal(2, Directory.GetFiles(fallback).Length);
+        Directory.Delete(fallback, true);
 
         Run(() => Call(form, "DeleteChecked"), Press("OK"));
         Assert.Equal("1936325729", boxes.Last());
@@ -339,6 +355,11 @@ public class FinderTests : IDisposable
         Assert.True(FileUtils.IsFileHidden(Path.Combine(dir, ".u")));
         Assert.False(FileUtils.IsFileHidden(a));
         Assert.False(FileUtils.IsDirectoryReadOnly(dir));
+        string hidden = Directory.CreateDirectory(Path.Combine(dir, ".h")).FullName;
+        Assert.True(FileUtils.IsDirectoryHidden(hidden));
+        Assert.False(FileUtils.IsDirectoryReadOnly(hidden));
+        File.SetAttributes(hidden, FileAttributes.Directory | FileAttributes.ReadOnly);
+        Assert.True(FileUtils.IsDirectoryReadOnly(hidden));
         Assert.Equal("5", FileUtils.GetFileSizeText(a));
         Assert.Equal(File.GetLastWriteTime(a).ToString(), FileUtils.GetFileLastWriteTime(a));
         string hash = FileUtils.ComputeFileHash(a);
