@@ -164,7 +164,7 @@ public sealed class DeleteOptionsForm : Form
                 break;
             case DuplicateFilesFinder.DupDeleteType.MoveToFolder:
                 radioButton2.Checked = true;
-                textBox2.Text = FileHelper.SettingInfo.ExcludedPattern;
+                textBox2.Text = FileHelper.SettingInfo.MoveFolder;
                radioButton2.Enabled = true;
                            
                 break;    
@@ -205,7 +205,7 @@ public sealed class DeleteOptionsForm : Form
 				if(!System.IO.Directory.Exists(textBox2.Text))
 					System.IO.Directory.CreateDirectory(textBox2.Text);
 				FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.MoveToFolder;	//保留删除默认选择
-				FileHelper.SettingInfo.ExcludedPattern = textBox2.Text;
+				FileHelper.SettingInfo.MoveFolder = textBox2.Text;
 			}
 			catch
 			{

@@ -46,14 +46,14 @@ public sealed class DuplicateFilesForm : Form
     private StatusStrip statusBar;
     public ImageList smallImages;
     public ToolStripStatusLabel statusLabel;
-    private global::System.Windows.Forms.Timer staticQueueTimer;
+    private global::System.Windows.Forms.Timer topMostTimer;
     private FolderBrowserDialog SearchFolder;
     public ImageList largeImages;
     private SplitContainer splitMainContainer;
-    private ListView foundFilesTreeListView;
+    private ListView drivesListView;
     private global::System.Windows.Forms.ColumnHeader dthName;
     private global::System.Windows.Forms.ColumnHeader dthType;
-    private global::System.Windows.Forms.ColumnHeader dthFreeSpace;
+    private global::System.Windows.Forms.ColumnHeader dthVolumeLabel;
     private global::System.Windows.Forms.ColumnHeader dthFormat;
     private global::System.Windows.Forms.ColumnHeader dthFreeP;
     private System.Windows.Forms.ColumnHeader dthTotalSpace;
@@ -75,13 +75,13 @@ public sealed class DuplicateFilesForm : Form
     private Button killSearchProcessBtn;
     private LinkLabel lnkDirectory;
     private ContextMenuStrip contextMenu;
-    private ToolStripMenuItem банToolStripMenuItem;
+    private ToolStripMenuItem contextDelete;
     private ToolStripSeparator contextSeparator;
     private ToolStripMenuItem contextCheck;
     private ToolStripMenuItem contextUncheck;
     private ToolStripSeparator Separator22;
-    private ToolStripMenuItem открытьПапкуToolStripMenuItem;
-    private ToolStripMenuItem открытьToolStripMenuItem;
+    private ToolStripMenuItem contextOpenFolder;
+    private ToolStripMenuItem contextOpen;
     private ToolStripButton btnMenuSearch;
     private ToolStripSeparator menuSeparator4;
     private ToolStripButton btnMenuSelectAll;
@@ -96,8 +96,8 @@ public sealed class DuplicateFilesForm : Form
     private DataGridViewTextBoxColumn dataGridViewTextBoxColumn3;
     private DataGridViewTextBoxColumn dataGridViewTextBoxColumn2;
     private DataGridViewTextBoxColumn dataGridViewTextBoxColumn1;
-    private DataGridViewTextBoxColumn существоватьNewDataGridViewTextBoxColumn;
-    private DataGridViewTextBoxColumn идентификатор;
+    private DataGridViewTextBoxColumn modifiedColumn;
+    private DataGridViewTextBoxColumn idColumn;
 
     /// <summary>
     /// Counts only operations whose call returned 0 since the last search. StartSearch and
@@ -116,15 +116,15 @@ public sealed class DuplicateFilesForm : Form
         this.statusBar = new global::System.Windows.Forms.StatusStrip();
         this.statusLabel = new global::System.Windows.Forms.ToolStripStatusLabel();
         this.smallImages = new global::System.Windows.Forms.ImageList(this.components);
-        this.staticQueueTimer = new global::System.Windows.Forms.Timer(this.components);
+        this.topMostTimer = new global::System.Windows.Forms.Timer(this.components);
         this.SearchFolder = new global::System.Windows.Forms.FolderBrowserDialog();
         this.largeImages = new global::System.Windows.Forms.ImageList(this.components);
         this.splitMainContainer = new global::System.Windows.Forms.SplitContainer();
         this.lnkDirectory = new global::System.Windows.Forms.LinkLabel();
-        this.foundFilesTreeListView = new global::System.Windows.Forms.ListView();
+        this.drivesListView = new global::System.Windows.Forms.ListView();
         this.dthName = new global::System.Windows.Forms.ColumnHeader();
         this.dthType = new global::System.Windows.Forms.ColumnHeader();
-        this.dthFreeSpace = new global::System.Windows.Forms.ColumnHeader();
+        this.dthVolumeLabel = new global::System.Windows.Forms.ColumnHeader();
         this.dthFormat = new global::System.Windows.Forms.ColumnHeader();
         this.dthFreeP = new global::System.Windows.Forms.ColumnHeader();
         this.dthTotalSpace = new global::System.Windows.Forms.ColumnHeader();
@@ -134,8 +134,8 @@ public sealed class DuplicateFilesForm : Form
         this.dataGridViewTextBoxColumn3 = new System.Windows.Forms.DataGridViewTextBoxColumn();
         this.dataGridViewTextBoxColumn2 = new System.Windows.Forms.DataGridViewTextBoxColumn();
         this.dataGridViewTextBoxColumn1 = new System.Windows.Forms.DataGridViewTextBoxColumn();
-        this.существоватьNewDataGridViewTextBoxColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
-        this.идентификатор = new System.Windows.Forms.DataGridViewTextBoxColumn();
+        this.modifiedColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
+        this.idColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
         this.killSearchProcessBtn = new global::System.Windows.Forms.Button();
         this.menuStripMain = new global::System.Windows.Forms.MenuStrip();
         this.menuFile = new global::System.Windows.Forms.ToolStripMenuItem();
@@ -154,13 +154,13 @@ public sealed class DuplicateFilesForm : Form
         this.menuHelp = new global::System.Windows.Forms.ToolStripMenuItem();
         this.menuAbout = new global::System.Windows.Forms.ToolStripMenuItem();
         this.contextMenu = new global::System.Windows.Forms.ContextMenuStrip(this.components);
-        this.банToolStripMenuItem = new global::System.Windows.Forms.ToolStripMenuItem();
+        this.contextDelete = new global::System.Windows.Forms.ToolStripMenuItem();
         this.contextSeparator = new global::System.Windows.Forms.ToolStripSeparator();
         this.contextCheck = new global::System.Windows.Forms.ToolStripMenuItem();
         this.contextUncheck = new global::System.Windows.Forms.ToolStripMenuItem();
         this.Separator22 = new global::System.Windows.Forms.ToolStripSeparator();
-        this.открытьПапкуToolStripMenuItem = new global::System.Windows.Forms.ToolStripMenuItem();
-        this.открытьToolStripMenuItem = new global::System.Windows.Forms.ToolStripMenuItem();
+        this.contextOpenFolder = new global::System.Windows.Forms.ToolStripMenuItem();
+        this.contextOpen = new global::System.Windows.Forms.ToolStripMenuItem();
         this.btnMenuSearch = new global::System.Windows.Forms.ToolStripButton();
         this.menuSeparator4 = new global::System.Windows.Forms.ToolStripSeparator();
         this.btnMenuSelectAll = new global::System.Windows.Forms.ToolStripButton();
@@ -194,7 +194,7 @@ public sealed class DuplicateFilesForm : Form
         this.smallImages.ImageSize = new System.Drawing.Size(16, 16);
         this.smallImages.TransparentColor = System.Drawing.Color.Transparent;
 
-        this.staticQueueTimer.Tick += new System.EventHandler(this.TimerResetAlwaysOnTopProperty);
+        this.topMostTimer.Tick += new System.EventHandler(this.TimerResetAlwaysOnTopProperty);
 
         this.largeImages.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit;
         this.largeImages.ImageSize = new System.Drawing.Size(16, 16);
@@ -207,7 +207,7 @@ public sealed class DuplicateFilesForm : Form
         this.splitMainContainer.Orientation = System.Windows.Forms.Orientation.Horizontal;
         
         this.splitMainContainer.Panel1.Controls.Add(this.lnkDirectory);
-        this.splitMainContainer.Panel1.Controls.Add(this.foundFilesTreeListView);
+        this.splitMainContainer.Panel1.Controls.Add(this.drivesListView);
         this.splitMainContainer.Panel1.Controls.Add(this.checkAvailableBtn);
         
         this.splitMainContainer.Panel2.Controls.Add(this.resultsGrid);
@@ -226,25 +226,25 @@ public sealed class DuplicateFilesForm : Form
         this.lnkDirectory.Text = "Other directory...";
         this.lnkDirectory.LinkClicked += new System.Windows.Forms.LinkLabelLinkClickedEventHandler(this.lnkDirectory_Click);
 
-        this.foundFilesTreeListView.CheckBoxes = true;
-        this.foundFilesTreeListView.Columns.AddRange(new System.Windows.Forms.ColumnHeader[] {
+        this.drivesListView.CheckBoxes = true;
+        this.drivesListView.Columns.AddRange(new System.Windows.Forms.ColumnHeader[] {
         this.dthName,
         this.dthType,
-        this.dthFreeSpace,
+        this.dthVolumeLabel,
         this.dthFormat,
         this.dthFreeP,
         this.dthTotalSpace});
-        this.foundFilesTreeListView.Dock = System.Windows.Forms.DockStyle.Fill;
-        this.foundFilesTreeListView.FullRowSelect = true;
-        this.foundFilesTreeListView.Location = new System.Drawing.Point(0, 23);
-        this.foundFilesTreeListView.MultiSelect = false;
-        this.foundFilesTreeListView.Name = StringTable.Get(1936321208);
-        this.foundFilesTreeListView.Size = new System.Drawing.Size(804, 96);
-        this.foundFilesTreeListView.SmallImageList = this.smallImages;
-        this.foundFilesTreeListView.TabIndex = 7;
-        this.foundFilesTreeListView.UseCompatibleStateImageBehavior = false;
-        this.foundFilesTreeListView.View = System.Windows.Forms.View.Details;
-        this.foundFilesTreeListView.ItemChecked += new System.Windows.Forms.ItemCheckedEventHandler(this.drivesGrid_ItemChecked);
+        this.drivesListView.Dock = System.Windows.Forms.DockStyle.Fill;
+        this.drivesListView.FullRowSelect = true;
+        this.drivesListView.Location = new System.Drawing.Point(0, 23);
+        this.drivesListView.MultiSelect = false;
+        this.drivesListView.Name = StringTable.Get(1936321208);
+        this.drivesListView.Size = new System.Drawing.Size(804, 96);
+        this.drivesListView.SmallImageList = this.smallImages;
+        this.drivesListView.TabIndex = 7;
+        this.drivesListView.UseCompatibleStateImageBehavior = false;
+        this.drivesListView.View = System.Windows.Forms.View.Details;
+        this.drivesListView.ItemChecked += new System.Windows.Forms.ItemCheckedEventHandler(this.drivesListView_ItemChecked);
 
         this.dthName.Text = "Drive";
         this.dthName.Width = 80;
@@ -252,8 +252,8 @@ public sealed class DuplicateFilesForm : Form
         this.dthType.Text = "Drive Type";
         this.dthType.Width = 80;
         
-        this.dthFreeSpace.Text = "Volume Label";
-        this.dthFreeSpace.Width = 109;
+        this.dthVolumeLabel.Text = "Volume Label";
+        this.dthVolumeLabel.Width = 109;
         
         this.dthFormat.Text = "Format";
         this.dthFormat.Width = 77;
@@ -286,8 +286,8 @@ public sealed class DuplicateFilesForm : Form
         this.dataGridViewTextBoxColumn3,
         this.dataGridViewTextBoxColumn2,
         this.dataGridViewTextBoxColumn1,
-        this.существоватьNewDataGridViewTextBoxColumn,
-        this.идентификатор});
+        this.modifiedColumn,
+        this.idColumn});
         this.resultsGrid.Dock = System.Windows.Forms.DockStyle.Fill;
         this.resultsGrid.Location = new System.Drawing.Point(0, 23);
         this.resultsGrid.MultiSelect = false;
@@ -328,16 +328,16 @@ public sealed class DuplicateFilesForm : Form
         this.dataGridViewTextBoxColumn1.Name = "dataGridViewDataColumn1";
         this.dataGridViewTextBoxColumn1.ReadOnly = true;
 
-        this.существоватьNewDataGridViewTextBoxColumn.FillWeight = 113.6127f;
-        this.существоватьNewDataGridViewTextBoxColumn.HeaderText = "Modified date";
-        this.существоватьNewDataGridViewTextBoxColumn.Name = "dataGridViewDataColumn2";
-        this.существоватьNewDataGridViewTextBoxColumn.ReadOnly = true;
+        this.modifiedColumn.FillWeight = 113.6127f;
+        this.modifiedColumn.HeaderText = "Modified date";
+        this.modifiedColumn.Name = "dataGridViewDataColumn2";
+        this.modifiedColumn.ReadOnly = true;
 
-        this.идентификатор.FillWeight = 114.4539f;
-        this.идентификатор.HeaderText = "ID";
-        this.идентификатор.Name = "dataGridViewDataColumn3";
-        this.идентификатор.ReadOnly = true;
-        this.идентификатор.Visible = false;
+        this.idColumn.FillWeight = 114.4539f;
+        this.idColumn.HeaderText = "ID";
+        this.idColumn.Name = "dataGridViewDataColumn3";
+        this.idColumn.ReadOnly = true;
+        this.idColumn.Visible = false;
         
         this.killSearchProcessBtn.Dock = System.Windows.Forms.DockStyle.Top;
         this.killSearchProcessBtn.Enabled = false;
@@ -443,20 +443,20 @@ public sealed class DuplicateFilesForm : Form
         this.menuAbout.Click += new System.EventHandler(this.menuAbout_Click);
         
         this.contextMenu.Items.AddRange(new System.Windows.Forms.ToolStripItem[] {
-        this.банToolStripMenuItem,
+        this.contextDelete,
         this.contextSeparator,
         this.contextCheck,
         this.contextUncheck,
         this.Separator22,
-        this.открытьПапкуToolStripMenuItem,
-        this.открытьToolStripMenuItem});
+        this.contextOpenFolder,
+        this.contextOpen});
         this.contextMenu.Name = "contextMenu";
         this.contextMenu.Size = new System.Drawing.Size(128, 126);
 
-        this.банToolStripMenuItem.Name = "контекстноеМенюToolStripMenuItem";
-        this.банToolStripMenuItem.Size = new System.Drawing.Size(127, 22);
-        this.банToolStripMenuItem.Text = "Delete";
-        this.банToolStripMenuItem.Click += new System.EventHandler(this.банToolStripMenuItem_Click);
+        this.contextDelete.Name = "contextDelete";
+        this.contextDelete.Size = new System.Drawing.Size(127, 22);
+        this.contextDelete.Text = "Delete";
+        this.contextDelete.Click += new System.EventHandler(this.contextDelete_Click);
         
         this.contextSeparator.Name = "contextSeparator1";
         this.contextSeparator.Size = new System.Drawing.Size(124, 6);
@@ -474,15 +474,15 @@ public sealed class DuplicateFilesForm : Form
         this.Separator22.Name = "toolStripSeparator3";
         this.Separator22.Size = new System.Drawing.Size(124, 6);
         
-        this.открытьПапкуToolStripMenuItem.Name = "открытьПапкуToolStripMenuItem";
-        this.открытьПапкуToolStripMenuItem.Size = new System.Drawing.Size(127, 22);
-        this.открытьПапкуToolStripMenuItem.Text = "Open folder";
-        this.открытьПапкуToolStripMenuItem.Click += new System.EventHandler(this.открытьПапкуToolStripMenuItem_Click);
+        this.contextOpenFolder.Name = "contextOpenFolder";
+        this.contextOpenFolder.Size = new System.Drawing.Size(127, 22);
+        this.contextOpenFolder.Text = "Open folder";
+        this.contextOpenFolder.Click += new System.EventHandler(this.contextOpenFolder_Click);
 
-        this.открытьToolStripMenuItem.Name = StringTable.Get(1936320031);
-        this.открытьToolStripMenuItem.Size = new System.Drawing.Size(127, 22);
-        this.открытьToolStripMenuItem.Text = "Open";
-        this.открытьToolStripMenuItem.Click += new System.EventHandler(this.открытьToolStripMenuItem_Click);
+        this.contextOpen.Name = StringTable.Get(1936320031);
+        this.contextOpen.Size = new System.Drawing.Size(127, 22);
+        this.contextOpen.Text = "Open";
+        this.contextOpen.Click += new System.EventHandler(this.contextOpen_Click);
         
         this.btnMenuSearch.Image = ((System.Drawing.Image)(resources.GetObject("toolStripMenuItem4.Image")));
         this.btnMenuSearch.ImageTransparentColor = System.Drawing.Color.Magenta;
@@ -578,11 +578,11 @@ public sealed class DuplicateFilesForm : Form
         btnMenuSelectAll.Image = Resources.GetSelectAllIcon().ToBitmap();
         btnMenuUnSelectAll.Image = Resources.GetUnselectAllIcon().ToBitmap();
         btnMenuDelete.Image = Resources.GetDeleteIcon().ToBitmap();
-        банToolStripMenuItem.Image = Resources.GetDeleteIcon().ToBitmap();
+        contextDelete.Image = Resources.GetDeleteIcon().ToBitmap();
         contextCheck.Image = Resources.GetSelectAllIcon().ToBitmap();
         contextUncheck.Image = Resources.GetUnselectAllIcon().ToBitmap();
-        открытьПапкуToolStripMenuItem.Image = Resources.GetFolderIcon().ToBitmap();
-        открытьToolStripMenuItem.Image = Resources.GetOpenIcon().ToBitmap();
+        contextOpenFolder.Image = Resources.GetFolderIcon().ToBitmap();
+        contextOpen.Image = Resources.GetOpenIcon().ToBitmap();
         UpdateButtons();
     }
 
@@ -601,13 +601,13 @@ public sealed class DuplicateFilesForm : Form
 
     private void LoadDrives()
     {
-        // While true, drivesGrid_ItemChecked ignores events. The checks made below restore the
+        // While true, drivesListView_ItemChecked ignores events. The checks made below restore the
         // saved selection and must not rewrite FinderSettings.Drives halfway through.
         loadingDrives = true;
-        foundFilesTreeListView.Items.Clear();
+        drivesListView.Items.Clear();
         // The icons of the previous listing go with its items.
         smallImages.Images.Clear();
-        foundFilesTreeListView.BeginUpdate();
+        drivesListView.BeginUpdate();
         foreach (DriveInfo drive in DriveInfo.GetDrives())
         {
             // Drives that are not ready are skipped, because reading their label or format throws.
@@ -639,7 +639,7 @@ public sealed class DuplicateFilesForm : Form
                     catch
                     {
                     }
-                    foundFilesTreeListView.Items.Add(item);
+                    drivesListView.Items.Add(item);
                     // Drive queries can be slow, so messages are pumped after each drive to keep
                     // the window painting.
                     Application.DoEvents();
@@ -649,9 +649,9 @@ public sealed class DuplicateFilesForm : Form
         }
 
         // Selects the first listed drive, if there is one.
-        if (foundFilesTreeListView.Items.Count > 0)
+        if (drivesListView.Items.Count > 0)
         {
-            foundFilesTreeListView.SelectedIndices.Add(0);
+            drivesListView.SelectedIndices.Add(0);
         }
 
         // With no saved selection, only the drive holding the system directory is checked. The
@@ -660,7 +660,7 @@ public sealed class DuplicateFilesForm : Form
         if (FinderSettings.Instance.Drives.Count == 0)
         {
             char systemDrive = Environment.GetEnvironmentVariable("SystemDrive").ToLower()[0];
-            foreach (ListViewItem item in foundFilesTreeListView.Items)
+            foreach (ListViewItem item in drivesListView.Items)
             {
                 if (item.Text.ToLower()[0] == systemDrive)
                 {
@@ -671,7 +671,7 @@ public sealed class DuplicateFilesForm : Form
         }
         else
         {
-            foreach (ListViewItem item in foundFilesTreeListView.Items)
+            foreach (ListViewItem item in drivesListView.Items)
             {
                 // Saved entries are compared with the trimmed drive text. The result depends on
                 // how Drives.Contains compares DriveSelection values.
@@ -683,7 +683,7 @@ public sealed class DuplicateFilesForm : Form
                 Application.DoEvents();
             }
         }
-        foundFilesTreeListView.EndUpdate();
+        drivesListView.EndUpdate();
         loadingDrives = false;
     }
 
@@ -891,20 +891,20 @@ public sealed class DuplicateFilesForm : Form
             {
                 // An empty target folder, or one that cannot be created, is replaced by a default
                 // under the startup path, and that value is written back into the settings.
-                if (settings.ExcludedPattern == string.Empty)
+                if (settings.MoveFolder == string.Empty)
                 {
-                    settings.ExcludedPattern = Application.StartupPath + StringTable.Get(1936324219);
+                    settings.MoveFolder = Application.StartupPath + StringTable.Get(1936324219);
                 }
-                if (!Directory.Exists(settings.ExcludedPattern))
+                if (!Directory.Exists(settings.MoveFolder))
                 {
                     try
                     {
-                        Directory.CreateDirectory(settings.ExcludedPattern);
+                        Directory.CreateDirectory(settings.MoveFolder);
                     }
                     catch
                     {
-                        settings.ExcludedPattern = Application.StartupPath + StringTable.Get(1936324219);
-                        Directory.CreateDirectory(settings.ExcludedPattern);
+                        settings.MoveFolder = Application.StartupPath + StringTable.Get(1936324219);
+                        Directory.CreateDirectory(settings.MoveFolder);
                     }
                 }
                 progress.SetAnimation(ProgressDialog.DialogAnimation.FileMove);
@@ -924,7 +924,7 @@ public sealed class DuplicateFilesForm : Form
                         {
                             return;
                         }
-                        if (FileOperations.MoveFile(file.FullPath, settings.ExcludedPattern, false, true) == 0)
+                        if (FileOperations.MoveFile(file.FullPath, settings.MoveFolder, false, true) == 0)
                         {
                             deletedCount++;
                             RemoveRow(file);
@@ -1034,14 +1034,14 @@ public sealed class DuplicateFilesForm : Form
         {
             // With no drive checked, only a message is shown and the saved selection is left
             // unchanged.
-            if (foundFilesTreeListView.CheckedItems.Count == 0)
+            if (drivesListView.CheckedItems.Count == 0)
             {
                 MessageBox.Show(this, StringTable.Get(1936319236), StringTable.Get(1936325729), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                 return;
             }
 
             FinderSettings.Instance.Drives.Clear();
-            foreach (ListViewItem item in foundFilesTreeListView.Items)
+            foreach (ListViewItem item in drivesListView.Items)
             {
                 if (item.Checked)
                 {
@@ -1098,7 +1098,7 @@ public sealed class DuplicateFilesForm : Form
     /// </summary>
     private void TimerResetAlwaysOnTopProperty(object sender, EventArgs e)
     {
-        staticQueueTimer.Enabled = false;
+        topMostTimer.Enabled = false;
         TopMost = false;
     }
 
@@ -1212,7 +1212,7 @@ public sealed class DuplicateFilesForm : Form
     /// Goes through DeleteFiles, so a single-row delete gets the same confirmations and cap. The
     /// context menu is attached only after a row was hit, so a selected row exists.
     /// </summary>
-    private void банToolStripMenuItem_Click(object sender, EventArgs e)
+    private void contextDelete_Click(object sender, EventArgs e)
     {
         DataGridViewRow row = resultsGrid.SelectedRows[0];
         FileEntry entry = (FileEntry)row.Tag;
@@ -1242,7 +1242,7 @@ public sealed class DuplicateFilesForm : Form
         }
     }
 
-    private void открытьПапкуToolStripMenuItem_Click(object sender, EventArgs e)
+    private void contextOpenFolder_Click(object sender, EventArgs e)
     {
         if (resultsGrid.SelectedRows.Count > 0)
         {
@@ -1259,7 +1259,7 @@ public sealed class DuplicateFilesForm : Form
         }
     }
 
-    private void открытьToolStripMenuItem_Click(object sender, EventArgs e)
+    private void contextOpen_Click(object sender, EventArgs e)
     {
         if (resultsGrid.SelectedRows.Count > 0)
         {
@@ -1301,12 +1301,12 @@ public sealed class DuplicateFilesForm : Form
     /// Rebuilds the saved drives from the checked items as shown, not lower-cased. Events raised
     /// during LoadDrives are skipped.
     /// </summary>
-    private void drivesGrid_ItemChecked(object sender, ItemCheckedEventArgs e)
+    private void drivesListView_ItemChecked(object sender, ItemCheckedEventArgs e)
     {
         if (!loadingDrives)
         {
             FinderSettings.Instance.Drives.Clear();
-            foreach (ListViewItem item in foundFilesTreeListView.CheckedItems)
+            foreach (ListViewItem item in drivesListView.CheckedItems)
             {
                 FinderSettings.Instance.Drives.Add(new DriveSelection(item.Text));
             }

@@ -98,7 +98,7 @@ public sealed class FinderSettings
     public DuplicateFilesFinder.SelectedDrives Drives = new DuplicateFilesFinder.SelectedDrives();
     public DuplicateFilesFinder.DupDeleteType DeleteType = DuplicateFilesFinder.DupDeleteType.Delete;
     /// <summary>The folder that deleted duplicates are moved to.</summary>
-    public string ExcludedPattern = string.Empty;
+    public string MoveFolder = string.Empty;
     public DuplicateFilesFinder.ScanMode FilterMode = DuplicateFilesFinder.ScanMode.ScanAllFiles;
     /// <summary>Extensions written as "*.ext", lower case.</summary>
     public List<string> MyFilesFilterCol = new List<string>();
@@ -125,7 +125,7 @@ public static class FileHelper
         using (StreamWriter writer = new StreamWriter(SettingFile))
         {
             writer.WriteLine("DeleteType=" + settings.DeleteType);
-            writer.WriteLine("MoveFolder=" + settings.ExcludedPattern);
+            writer.WriteLine("MoveFolder=" + settings.MoveFolder);
             writer.WriteLine("FilterMode=" + settings.FilterMode);
             foreach (DriveSelection drive in settings.Drives)
             {
@@ -166,7 +166,7 @@ public static class FileHelper
                     settings.DeleteType = (DuplicateFilesFinder.DupDeleteType)Enum.Parse(typeof(DuplicateFilesFinder.DupDeleteType), value);
                     break;
                 case "MoveFolder":
-                    settings.ExcludedPattern = value;
+                    settings.MoveFolder = value;
                     break;
                 case "FilterMode":
                     settings.FilterMode = (DuplicateFilesFinder.ScanMode)Enum.Parse(typeof(DuplicateFilesFinder.ScanMode), value);

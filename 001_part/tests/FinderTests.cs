@@ -46,7 +46,7 @@ public class FinderTests : IDisposable
     static void Call(object o, string name, params object[] args) { o.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(o, args); }
     void Click(string item) { Field<ToolStripItem>(form, item).PerformClick(); }
     DataGridView Grid { get { return form.resultsGrid; } }
-    ListView Drives { get { return Field<ListView>(form, "foundFilesTreeListView"); } }
+    ListView Drives { get { return Field<ListView>(form, "drivesListView"); } }
     List<bool> Checks() { return Grid.Rows.Cast<DataGridViewRow>().Select(r => (bool)r.Cells[0].Value).ToList(); }
     List<string> Names() { return Grid.Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[1].Value).ToList(); }
 
@@ -235,7 +235,7 @@ public class FinderTests : IDisposable
         Assert.Equal(2, Directory.GetFiles(Path.Combine(trash, "Trash", "files")).Length);
         Directory.Delete(trash, true);
 
-        FinderSettings.Instance.ExcludedPattern = dir + "moved";
+        FinderSettings.Instance.MoveFolder = dir + "moved";
         DeleteChecked(DupDeleteType.MoveToFolder, null);
         Assert.Equal(2, Directory.GetFiles(dir + "moved").Length);
         Directory.Delete(dir + "moved", true);
@@ -243,9 +243,9 @@ public class FinderTests : IDisposable
         // A target folder that cannot be made (under a file) gives way to the default folder,
         // and the settings follow it.
         string fallback = Application.StartupPath + "1936324219";
-        FinderSettings.Instance.ExcludedPattern = Path.Combine(dir, "a1.txt", "moved");
+        FinderSettings.Instance.MoveFolder = Path.Combine(dir, "a1.txt", "moved");
         DeleteChecked(DupDeleteType.MoveToFolder, null);
-        Assert.Equal(fallback, FinderSettings.Instance.ExcludedPattern);
+        Assert.Equal(fallback, FinderSettings.Instance.MoveFolder);
         Assert.Equal(2, Directory.GetFiles(fallback).Length);
         Directory.Delete(fallback, true);
 
@@ -263,12 +263,12 @@ public class FinderTests : IDisposable
         System.Diagnostics.Process.Start("chmod", "+x " + dir + "/run1 " + dir + "/run2").WaitForExit();
         Search(dir);
         Grid.Rows[1].Selected = true;
-        Click("открытьToolStripMenuItem");
+        Click("contextOpen");
         string ran = (string)Grid.Rows[1].Cells[2].Value + ".ran";
         for (int i = 0; i < 50 && !File.Exists(ran); i++) System.Threading.Thread.Sleep(100);
         Assert.True(File.Exists(ran));
         // The folder opener's program and arguments are hidden strings; here it reports the failed start.
-        Run(() => Click("открытьПапкуToolStripMenuItem"), Press("OK"));
+        Run(() => Click("contextOpenFolder"), Press("OK"));
         Assert.Equal("1936318567", boxes.Last());
     }
 
@@ -287,7 +287,7 @@ public class FinderTests : IDisposable
         Directory.Delete(target);
         FinderSettings.Instance = new FinderSettings();
         FileHelper.LoadSettingFile();
-        Assert.Equal(target, FileHelper.SettingInfo.ExcludedPattern);
+        Assert.Equal(target, FileHelper.SettingInfo.MoveFolder);
         bool moveChecked = false;
         Run(() => Click("menuDeleteOptions"), On<DeleteOptionsForm>(d => { moveChecked = Field<RadioButton>(d, "radioButton2").Checked; d.Close(); }));
         Assert.True(moveChecked);
@@ -332,7 +332,7 @@ public class FinderTests : IDisposable
         // The step waits until the started window has listed its drives.
         Run(() => typeof(DuplicateFilesForm).Assembly.EntryPoint.Invoke(null, null), f =>
         {
-            ListView list = f is DuplicateFilesForm ? Field<ListView>(f, "foundFilesTreeListView") : null;
+            ListView list = f is DuplicateFilesForm ? Field<ListView>(f, "drivesListView") : null;
             if (list == null || list.Items.Count == 0 || Field<bool>(f, "loadingDrives")) return false;
             rootChecked = list.Items.Cast<ListViewItem>().Single(i => i.Text == "/").Checked;
             Field<ToolStripItem>(f, "menuQuit").PerformClick();
