@@ -12,9 +12,9 @@ public sealed class DeleteOptionsForm : Form
 	private System.ComponentModel.IContainer components;
 	private System.Windows.Forms.Button btnBrow;
 	private System.Windows.Forms.TextBox textBox2;
-	private System.Windows.Forms.RadioButton DHG;
-	private System.Windows.Forms.RadioButton radioButton2;
-	private System.Windows.Forms.RadioButton DHD;
+	private System.Windows.Forms.RadioButton recycleOption;
+	private System.Windows.Forms.RadioButton moveOption;
+	private System.Windows.Forms.RadioButton deleteOption;
 	private System.Windows.Forms.Label label1;
 	private System.Windows.Forms.Button btnOk;
 	private System.Windows.Forms.Button button3;
@@ -28,9 +28,9 @@ public sealed class DeleteOptionsForm : Form
 	{
         this.btnBrow = new System.Windows.Forms.Button();
         this.textBox2 = new System.Windows.Forms.TextBox();
-        this.DHG = new System.Windows.Forms.RadioButton();
-        this.radioButton2 = new System.Windows.Forms.RadioButton();
-        this.DHD = new System.Windows.Forms.RadioButton();
+        this.recycleOption = new System.Windows.Forms.RadioButton();
+        this.moveOption = new System.Windows.Forms.RadioButton();
+        this.deleteOption = new System.Windows.Forms.RadioButton();
         this.label1 = new System.Windows.Forms.Label();
         this.btnOk = new System.Windows.Forms.Button();
         this.button3 = new System.Windows.Forms.Button();
@@ -55,40 +55,40 @@ public sealed class DeleteOptionsForm : Form
         this.textBox2.Size = new System.Drawing.Size(291, 20);
         this.textBox2.TabIndex = 14;
         // 
-        // DHG
+        // recycleOption
         // 
-        this.DHG.AutoSize = true;
-        this.DHG.Location = new System.Drawing.Point(12, 61);
-        this.DHG.Name = "DHG";
-        this.DHG.Size = new System.Drawing.Size(145, 17);
-        this.DHG.TabIndex = 13;
-        this.DHG.Text = "Delete to Recycle Bin";
-        this.DHG.UseVisualStyleBackColor = true;
-        this.DHG.CheckedChanged += new System.EventHandler(this.CheckedChanged);
+        this.recycleOption.AutoSize = true;
+        this.recycleOption.Location = new System.Drawing.Point(12, 61);
+        this.recycleOption.Name = "recycleOption";
+        this.recycleOption.Size = new System.Drawing.Size(145, 17);
+        this.recycleOption.TabIndex = 13;
+        this.recycleOption.Text = "Delete to Recycle Bin";
+        this.recycleOption.UseVisualStyleBackColor = true;
+        this.recycleOption.CheckedChanged += new System.EventHandler(this.CheckedChanged);
         // 
-        // radioButton2
+        // moveOption
         // 
-        this.radioButton2.AutoSize = true;
-        this.radioButton2.Location = new System.Drawing.Point(12, 84);
-        this.radioButton2.Name = "radioButton2";
-        this.radioButton2.Size = new System.Drawing.Size(138, 17);
-        this.radioButton2.TabIndex = 12;
-        this.radioButton2.Text = "Move to specify path:";
-        this.radioButton2.UseVisualStyleBackColor = true;
-        this.radioButton2.CheckedChanged += new System.EventHandler(this.CheckedChanged);
+        this.moveOption.AutoSize = true;
+        this.moveOption.Location = new System.Drawing.Point(12, 84);
+        this.moveOption.Name = "moveOption";
+        this.moveOption.Size = new System.Drawing.Size(138, 17);
+        this.moveOption.TabIndex = 12;
+        this.moveOption.Text = "Move to specify path:";
+        this.moveOption.UseVisualStyleBackColor = true;
+        this.moveOption.CheckedChanged += new System.EventHandler(this.CheckedChanged);
         // 
-        // DHD
+        // deleteOption
         // 
-        this.DHD.AutoSize = true;
-        this.DHD.Checked = true;
-        this.DHD.Location = new System.Drawing.Point(12, 38);
-        this.DHD.Name = "DHD";
-        this.DHD.Size = new System.Drawing.Size(235, 17);
-        this.DHD.TabIndex = 11;
-        this.DHD.TabStop = true;
-        this.DHD.Text = "Delete to Recycle Bin(can\'t be restored)";
-        this.DHD.UseVisualStyleBackColor = true;
-        this.DHD.CheckedChanged += new System.EventHandler(this.CheckedChanged);
+        this.deleteOption.AutoSize = true;
+        this.deleteOption.Checked = true;
+        this.deleteOption.Location = new System.Drawing.Point(12, 38);
+        this.deleteOption.Name = "deleteOption";
+        this.deleteOption.Size = new System.Drawing.Size(235, 17);
+        this.deleteOption.TabIndex = 11;
+        this.deleteOption.TabStop = true;
+        this.deleteOption.Text = "Delete to Recycle Bin(can\'t be restored)";
+        this.deleteOption.UseVisualStyleBackColor = true;
+        this.deleteOption.CheckedChanged += new System.EventHandler(this.CheckedChanged);
         // 
         // label1
         // 
@@ -132,9 +132,9 @@ public sealed class DeleteOptionsForm : Form
         this.Controls.Add(this.label1);
         this.Controls.Add(this.btnBrow);
         this.Controls.Add(this.textBox2);
-        this.Controls.Add(this.DHG);
-        this.Controls.Add(this.radioButton2);
-        this.Controls.Add(this.DHD);
+        this.Controls.Add(this.recycleOption);
+        this.Controls.Add(this.moveOption);
+        this.Controls.Add(this.deleteOption);
         this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
         this.MaximizeBox = false;
         this.MinimizeBox = false;
@@ -148,24 +148,23 @@ public sealed class DeleteOptionsForm : Form
 
     public void LoadSettings()
     {
-        this.Text=this.Text ;
 
         this.Icon = Resources.GetAppIcon();
 
         // Each stored delete type checks its matching radio button. Any other value leaves the
-        // designer default, which is DHD.
+        // designer default, which is deleteOption.
         switch (FileHelper.SettingInfo.DeleteType)
         {
             case DuplicateFilesFinder.DupDeleteType.RecycleBin:
-                DHG.Checked = true;
+                recycleOption.Checked = true;
                 break;
             case DuplicateFilesFinder.DupDeleteType.Delete:
-                DHD.Checked = true;
+                deleteOption.Checked = true;
                 break;
             case DuplicateFilesFinder.DupDeleteType.MoveToFolder:
-                radioButton2.Checked = true;
+                moveOption.Checked = true;
                 textBox2.Text = FileHelper.SettingInfo.MoveFolder;
-               radioButton2.Enabled = true;
+               moveOption.Enabled = true;
                            
                 break;    
         }
@@ -188,11 +187,11 @@ public sealed class DeleteOptionsForm : Form
 	// event : Save
 	private void OnSave(object sender, EventArgs e)
 	{
-		if(DHD.Checked)
+		if(deleteOption.Checked)
 		{
 			FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.Delete;	//保留删除默认选择
 		}
-        else if (DHG.Checked)	// RECYCLE
+        else if (recycleOption.Checked)	// RECYCLE
 		{
 			FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.RecycleBin;	//保留删除默认选择
 		}
@@ -242,7 +241,7 @@ public sealed class DeleteOptionsForm : Form
 	/// </summary>
 	private void CheckedChanged(object sender, System.EventArgs e)
 	{
-		if(radioButton2.Checked)
+		if(moveOption.Checked)
 		{
 			textBox2.Enabled=true;
 			btnBrow.Enabled=true;

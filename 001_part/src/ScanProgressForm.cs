@@ -16,7 +16,7 @@ public sealed class ScanProgressForm : Form
 	public static DuplicateFilesForm MainForm;
 
     private IContainer components;
-	private System.Windows.Forms.Button btnClose;
+	private System.Windows.Forms.Button btnPause;
 	private System.Windows.Forms.Button btnCancel;
 	private System.Windows.Forms.Timer timer1;
 	private System.Windows.Forms.Label label2;
@@ -50,7 +50,7 @@ public sealed class ScanProgressForm : Form
 	/// them, then closes the dialog. Controls are changed through Invoke, on the window's own
 	/// thread: under Mono a control changed by the worker while it paints corrupts memory.
 	/// </summary>
-	private void DeleteDupFiles()
+	private void RunScan()
 	{
 		this.GetPathFilesCache();
 
@@ -113,10 +113,6 @@ public sealed class ScanProgressForm : Form
 					{
 						try
 						{
-							string Ename = "*" + System.IO.Path.GetExtension(FileName).ToLower();
-		
-							bInclude = FileHelper.SettingInfo.MyFilesFilterCol.Contains(Ename);                    
-						
                             FileEntry item = new FileEntry();				
 							
 							item.FileName = System.IO.Path.GetFileName(FileName);
@@ -222,11 +218,6 @@ public sealed class ScanProgressForm : Form
 				// SECOND 
 				FileEntry dupItem_next = this.procFiles.GetDupFileItem(i);
 
-				string FilePath_prev = System.IO.Path.GetDirectoryName(dupItem_prev.FullPath);
-				string FilePath_next = System.IO.Path.GetDirectoryName(dupItem_next.FullPath);
-				string w_prev = System.IO.Path.GetFileName(dupItem_prev.FullPath);
-				string w_next = System.IO.Path.GetFileName(dupItem_next.FullPath);
-			
 				if(dupItem_prev.Hash == dupItem_next.Hash && dupItem_prev.Hash != string.Empty)
 				{
 					// The first file of a group is added unchecked and gets a new colour. Later
@@ -273,8 +264,6 @@ public sealed class ScanProgressForm : Form
 
 	private delegate void AddRowDelegate(FileEntry cell, bool bNewLine);
 
-	private delegate void SetTextDelegate(string s);
-
 	public void SetPaused(bool bPause)
 	{
 		try
@@ -305,7 +294,7 @@ public sealed class ScanProgressForm : Form
 		}
 		try
 		{
-			InitCreaterInfo(strInfo);
+			SetMainStatus(strInfo);
 		}
 		catch{}
 
@@ -334,8 +323,8 @@ public sealed class ScanProgressForm : Form
 		lbinfo.Text = findDupFiles + "";
 	}
 
-	// InitCreaterInfo
-	private void InitCreaterInfo(string s)
+	// SetMainStatus
+	private void SetMainStatus(string s)
 	{			
 			MainForm.statusLabel.Text = s;
 	}
@@ -385,7 +374,7 @@ public sealed class ScanProgressForm : Form
 
             MainForm.resultsGrid.Rows.Add(dgr);
 
-            InitCreaterInfo("(Searching...) Found " + MainForm.resultsGrid.Rows.Count);
+            SetMainStatus("(Searching...) Found " + MainForm.resultsGrid.Rows.Count);
 		}
 		catch{}
 
@@ -403,7 +392,7 @@ public sealed class ScanProgressForm : Form
 	private void InitializeComponent()
 	{
         this.components = new System.ComponentModel.Container();
-        this.btnClose = new System.Windows.Forms.Button();
+        this.btnPause = new System.Windows.Forms.Button();
         this.btnCancel = new System.Windows.Forms.Button();
         this.timer1 = new System.Windows.Forms.Timer(this.components);
         this.label2 = new System.Windows.Forms.Label();
@@ -413,15 +402,15 @@ public sealed class ScanProgressForm : Form
         ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).BeginInit();
         this.SuspendLayout();
         // 
-        // btnClose
+        // btnPause
         // 
-        this.btnClose.Location = new System.Drawing.Point(128, 83);
-        this.btnClose.Name = "btnClose";
-        this.btnClose.Size = new System.Drawing.Size(75, 23);
-        this.btnClose.TabIndex = 0;
-        this.btnClose.Text = "Pause";
-        this.btnClose.UseVisualStyleBackColor = true;
-        this.btnClose.Click += new System.EventHandler(this.OnClose);
+        this.btnPause.Location = new System.Drawing.Point(128, 83);
+        this.btnPause.Name = "btnPause";
+        this.btnPause.Size = new System.Drawing.Size(75, 23);
+        this.btnPause.TabIndex = 0;
+        this.btnPause.Text = "Pause";
+        this.btnPause.UseVisualStyleBackColor = true;
+        this.btnPause.Click += new System.EventHandler(this.OnPause);
         // 
         // btnCancel
         // 
@@ -481,7 +470,7 @@ public sealed class ScanProgressForm : Form
         this.Controls.Add(this.progressBar1);
         this.Controls.Add(this.label2);
         this.Controls.Add(this.btnCancel);
-        this.Controls.Add(this.btnClose);
+        this.Controls.Add(this.btnPause);
         this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
         this.MaximizeBox = false;
         this.MinimizeBox = false;
@@ -495,19 +484,19 @@ public sealed class ScanProgressForm : Form
 
 	}
 
-	// OnClose: PAUSE
-	private void OnClose(object sender, EventArgs e)
+	// OnPause: Pause / Continue
+	private void OnPause(object sender, EventArgs e)
 	{
-		if(btnClose.Text==MyInfo.GetPauseInfo())
+		if(btnPause.Text==MyInfo.GetPauseInfo())
 		{
 			pictureBox1.Visible = false;
-			btnClose.Text=MyInfo.GetContinueInfo();
+			btnPause.Text=MyInfo.GetContinueInfo();
 			SetPaused(true);
 		}
 		else
 		{
 			pictureBox1.Visible = true;
-			btnClose.Text=MyInfo.GetPauseInfo();
+			btnPause.Text=MyInfo.GetPauseInfo();
 			SetPaused(false);
 		}
 	}
@@ -528,7 +517,7 @@ public sealed class ScanProgressForm : Form
 		// Disposing the timer means this tick fires only once, so only one worker thread is
 		// started.
 		timer1.Dispose();
-        searchThread = new Thread(new ThreadStart(DeleteDupFiles));
+        searchThread = new Thread(new ThreadStart(RunScan));
 		searchThread.IsBackground = true;
 		searchThread.Start();
 	}

@@ -159,7 +159,7 @@ public class FinderTests : IDisposable
             ScanProgressForm s = f as ScanProgressForm;
             if (s == null || Field<System.Threading.Thread>(s, "searchThread") == null) return false;
             Field<Button>(s, button).PerformClick();
-            pauseText(Field<Button>(s, "btnClose").Text);
+            pauseText(Field<Button>(s, "btnPause").Text);
             worker = Field<System.Threading.Thread>(s, "searchThread");
             return true;
         };
@@ -176,7 +176,7 @@ public class FinderTests : IDisposable
             File.WriteAllBytes(Path.Combine(dir, "n" + i), data);
         }
         List<string> texts = new List<string>();
-        Run(() => Search(dir), Scanning("btnClose", texts.Add), Scanning("btnClose", texts.Add), Scanning("btnCancel", texts.Add));
+        Run(() => Search(dir), Scanning("btnPause", texts.Add), Scanning("btnPause", texts.Add), Scanning("btnCancel", texts.Add));
         Assert.Equal(new[] { MyInfo.GetContinueInfo(), MyInfo.GetPauseInfo() }, texts.Take(2));
         Assert.False(Application.OpenForms.OfType<ScanProgressForm>().Any());
         Assert.True(worker.Join(5000));
@@ -278,7 +278,7 @@ public class FinderTests : IDisposable
         string target = dir + "target";
         Run(() => Click("menuDeleteOptions"), On<DeleteOptionsForm>(d =>
         {
-            Field<RadioButton>(d, "radioButton2").Checked = true;
+            Field<RadioButton>(d, "moveOption").Checked = true;
             Field<TextBox>(d, "textBox2").Text = target;
             Field<Button>(d, "btnOk").PerformClick();
         }));
@@ -289,7 +289,7 @@ public class FinderTests : IDisposable
         FileHelper.LoadSettingFile();
         Assert.Equal(target, FileHelper.SettingInfo.MoveFolder);
         bool moveChecked = false;
-        Run(() => Click("menuDeleteOptions"), On<DeleteOptionsForm>(d => { moveChecked = Field<RadioButton>(d, "radioButton2").Checked; d.Close(); }));
+        Run(() => Click("menuDeleteOptions"), On<DeleteOptionsForm>(d => { moveChecked = Field<RadioButton>(d, "moveOption").Checked; d.Close(); }));
         Assert.True(moveChecked);
     }
 
