@@ -106,7 +106,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D1_StartListsDrivesAndChecksSystemDrive()
+    public void StartListsDrivesAndChecksSystemDrive()
     {
         Assert.NotEmpty(Drives.Items);
         Assert.Equal(6, Drives.Items[0].SubItems.Count);
@@ -116,7 +116,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D2_SearchGroupsEqualContent()
+    public void SearchGroupsEqualContent()
     {
         Search(dir);
         Assert.Equal(4, Grid.Rows.Count);
@@ -137,7 +137,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D3_OtherDirectoryRestoresDrives()
+    public void OtherDirectoryRestoresDrives()
     {
         FinderSettings.Instance.Drives.Add(new DriveSelection("/"));
         FolderBrowserDialog picker = Field<FolderBrowserDialog>(form, "SearchFolder");
@@ -166,7 +166,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D4_PauseContinueAndCancelScan()
+    public void PauseContinueAndCancelScan()
     {
         // Large files keep the worker hashing, away from window calls, while it is paused.
         for (int i = 0; i < 4; i++)
@@ -183,7 +183,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D5_SelectAndUnselect()
+    public void SelectAndUnselect()
     {
         Search(dir);
         Click("menuSelectAll");
@@ -223,7 +223,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D6_DeleteRecycleAndMove()
+    public void DeleteRecycleAndMove()
     {
         DeleteChecked(DupDeleteType.Delete, null);
         DeleteChecked(DupDeleteType.Delete, "b2.dat");
@@ -254,7 +254,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D7_OpenAndOpenFolder()
+    public void OpenAndOpenFolder()
     {
         Write("run1", "#!/bin/sh\ntouch \"$0.ran\"\n");
         Write("run2", "#!/bin/sh\ntouch \"$0.ran\"\n");
@@ -273,7 +273,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D8_DeleteOptionsSaved()
+    public void DeleteOptionsSaved()
     {
         string target = dir + "target";
         Run(() => Click("menuDeleteOptions"), On<DeleteOptionsForm>(d =>
@@ -294,7 +294,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D9_FilterOnlyListedExtensions()
+    public void FilterOnlyListedExtensions()
     {
         Run(() => Click("menuFilter"), On<FilterDialog>(d =>
         {
@@ -307,7 +307,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D10_ExclusionsSkipFolders()
+    public void ExclusionsSkipFolders()
     {
         Run(() => Click("menuExclusions"), On<ExclusionsDialog>(d =>
         {
@@ -319,13 +319,13 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D11_About()
+    public void AboutOpens()
     {
         Run(() => Click("menuAbout"), On<AboutForm>(d => d.Close()));
     }
 
     [Fact]
-    public void D12_SettingsLoadedAtStartSavedAtQuit()
+    public void SettingsLoadedAtStartSavedAtQuit()
     {
         File.WriteAllLines(FileHelper.SettingFile, new[] { "Drive=/", "DeleteType=RecycleBin", "Old=1" });
         bool rootChecked = false;
@@ -345,7 +345,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void D13_PublicHelpers()
+    public void PublicHelpers()
     {
         string a = Path.Combine(dir, "a1.txt");
         File.Move(Path.Combine(dir, "u.txt"), Path.Combine(dir, ".u"));
@@ -378,7 +378,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void Rule_GroupsOfThreeAndColoursAlternate()
+    public void GroupsOfThreeAndColoursAlternate()
     {
         Write("sub/a3.txt", "alpha");
         Write("c1", "charlie"); Write("c2", "charlie");
@@ -395,7 +395,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void Rule_FilterAllFilesAndExcludedTopFolder()
+    public void FilterAllFilesAndExcludedTopFolder()
     {
         FinderSettings.Instance.MyFilesFilterCol.Add("*.txt");
         Search(dir);
@@ -406,7 +406,7 @@ public class FinderTests : IDisposable
     }
 
     [Fact]
-    public void Rule_UpdateButtonsStates()
+    public void UpdateButtonsStates()
     {
         string[] items = { "btnMenuSelectAll", "btnMenuUnSelectAll", "btnMenuDelete", "menuSelectAll", "menuUnselectAll", "menuDeleteSelected" };
         Func<string> state = () => string.Concat(items.Select(i => Field<ToolStripItem>(form, i).Enabled ? "1" : "0"));
