@@ -59,7 +59,7 @@ Public NotInheritable Class AppInfo
         ' sessions share it, but a renamed executable does not.
         mutex = New System.Threading.Mutex(False, "Global\" + GetProcessName(), createdNew)
 
-        If createdNew Then Return True Else Return False
+        Return createdNew
     End Function
 
 End Class
