@@ -243,8 +243,7 @@ Public NotInheritable Class SidHelper
 
         Runtime.InteropServices.Marshal.FreeHGlobal(sidPointer)
 
-        Dim sTempUser As String = sbDomain.ToString + "\" + sbName.ToString
-        Return sTempUser
+        Return sbDomain.ToString + "\" + sbName.ToString
     End Function
 
 #Region " Security / SID structures "
