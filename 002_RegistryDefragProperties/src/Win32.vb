@@ -207,8 +207,8 @@ Public NotInheritable Class SidHelper
     Public Shared Function ResolveAccountName(ByVal strSID As String) As String
         Dim dwresult As Integer
         Dim sidPointer As IntPtr = IntPtr.Zero
-        Dim startSid As Integer = 0
-        Dim startDomain As Integer = 0
+        Dim nameLength As Integer = 0
+        Dim domainLength As Integer = 0
         Dim sbName As New StringBuilder
         Dim sbDomain As New StringBuilder
 
@@ -226,10 +226,10 @@ Public NotInheritable Class SidHelper
 
         ' The first call passes zero sizes to learn the needed lengths; the second uses buffers of
         ' exactly those sizes.
-        LookupAccountSid(Nothing, sidPointer, sbName, startSid, sbDomain, startDomain, dwresult)
-        sbName = New StringBuilder(startSid)
-        sbDomain = New StringBuilder(startDomain)
-        Dim Success As Boolean = LookupAccountSid(Nothing, sidPointer, sbName, startSid, sbDomain, startDomain, dwresult)
+        LookupAccountSid(Nothing, sidPointer, sbName, nameLength, sbDomain, domainLength, dwresult)
+        sbName = New StringBuilder(nameLength)
+        sbDomain = New StringBuilder(domainLength)
+        Dim Success As Boolean = LookupAccountSid(Nothing, sidPointer, sbName, nameLength, sbDomain, domainLength, dwresult)
 
         If Not Success Then
             dwresult = Runtime.InteropServices.Marshal.GetLastWin32Error
