@@ -70,7 +70,7 @@ Public NotInheritable Class DriveResolver
 
     'Convert non-UNC path to device-path ...
     '(This can be used for search in the Taskmanager)
-    Public Function ResolvePath(ByVal UNCpath As String) As String
+    Public Function ResolvePath(ByVal localPath As String) As String
         ' Collects the index and device of every entry tried, used only in the exception message.
         Dim ret As String = String.Empty
 
@@ -83,13 +83,13 @@ Public NotInheritable Class DriveResolver
 
             ' The first entry with a non-empty replacement wins, and entries follow the bitmask
             ' order from A upward.
-            temp = current.ReplaceDosPath(UNCpath)
+            temp = current.ReplaceDosPath(localPath)
             If temp <> String.Empty Then _
                 Return temp
         Next
 
         ' No drive matched, so this throws instead of returning an empty string.
-        Throw New Exception("failed to convert local path to UNC path: '" + UNCpath + "'" + ControlChars.CrLf + _
+        Throw New Exception("failed to convert local path to UNC path: '" + localPath + "'" + ControlChars.CrLf + _
           "devices.Count: " + devices.Count.ToString + ret)
     End Function
 
