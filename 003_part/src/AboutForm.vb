@@ -9,7 +9,7 @@ Public NotInheritable Class AboutForm
 
         Me.Text = ""
         Icon = Resources2.GetMainIcon()
-        SerialNumberHead.Text = VersionInfo.bh() & "" & VersionInfo.kg() & " " & VersionInfo.ki() & ""
+        SerialNumberHead.Text = VersionInfo.GetCompany() & "" & VersionInfo.GetProduct() & " " & VersionInfo.GetVersion() & ""
         SerialNumberPicture.Image = Resources2.GetMainIcon().ToBitmap()
 
         ' The serial appears only when aw() is true; otherwise the box stays blank.

@@ -5,7 +5,7 @@ Public NotInheritable Class AppConfig
     ''' <summary>
     ''' Shared field, built when AppConfig is first used, from two VersionInfo calls.
     ''' </summary>
-    Private Shared AppCopyRight As String = "Copyright © 2014 " & VersionInfo.kg() & " " & VersionInfo.ki()
+    Private Shared AppCopyRight As String = "Copyright © 2014 " & VersionInfo.GetProduct() & " " & VersionInfo.GetVersion()
 
     Private Shared WebSite As String = "http://www.servicetools.example"
 

@@ -12,15 +12,15 @@ Public NotInheritable Class VersionInfo
 #Region "Methods"
 
     ' Company, product and version (major.minor) of the entry assembly's file, as 002's AppInfo reads them.
-    Public Shared Function bh() As String
+    Public Shared Function GetCompany() As String
         Return Version.CompanyName
     End Function
 
-    Public Shared Function kg() As String
+    Public Shared Function GetProduct() As String
         Return Version.ProductName
     End Function
 
-    Public Shared Function ki() As String
+    Public Shared Function GetVersion() As String
         Return Version.FileMajorPart & "." & Version.FileMinorPart
     End Function
 

@@ -81,7 +81,7 @@ Public Class AppTests
     Public Sub CopyRight_OpensTheAboutWindowWithoutSerial()
         Dim about As Exception() = WhenOpen(Of AboutForm)(
             Sub(form)
-                Assert.EndsWith(VersionInfo.ki(), Field(Of Label)(form, "SerialNumberHead").Text)
+                Assert.EndsWith(VersionInfo.GetVersion(), Field(Of Label)(form, "SerialNumberHead").Text)
                 Assert.Equal("", Field(Of RichTextBox)(form, "SerialNumberValue").Text)
             End Sub)
         Using main As New MainForm()
