@@ -87,8 +87,7 @@ Partial Class MainForm
     Private ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
     Private be_BarCode As System.Windows.Forms.ToolStripButton
 
-    ' Lays out the controls declared above: the form's InitializeComponent.
-    Private Sub ei()
+    Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.ToolStripSBLoad = New System.Windows.Forms.ToolStripSplitButton()

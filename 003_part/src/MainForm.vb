@@ -6,19 +6,16 @@ Public NotInheritable Class MainForm
 
 #End Region
 
-    ''' <summary>
-    ''' There is no InitializeComponent call here; construction runs only ei, then ej.
-    ''' </summary>
     Public Sub New()
-        ei()
-        ej()
+        InitializeComponent()
+        InitializeForm()
     End Sub
 
     ''' <summary>
     ''' Finishes the window as the other forms' InitializeForm does, and joins the bar-code button
     ''' to the check-list window and the copyright picture to the about window.
     ''' </summary>
-    Private Sub ej()
+    Private Sub InitializeForm()
         Me.Text = ""
         Icon = Resources2.GetMainIcon()
         CopyRight.Image = Resources2.GetMainIcon().ToBitmap()
