@@ -2,10 +2,10 @@ Public NotInheritable Class CheckListForm
 
 #Region "Fields"
 
-    Private BCAdd As OptionsDialog
+    Private Options As OptionsDialog
 
     Private BCI As ListViewItem
-    Private EngineDefaultBarCode As ListDataLoader
+    Private DataLoader As ListDataLoader
 
 #End Region
 
@@ -17,7 +17,7 @@ Public NotInheritable Class CheckListForm
     Private Sub InitializeForm()
         Me.Text = ""
         Icon = Resources2.GetMainIcon()
-        EngineDefaultBarCode = New ListDataLoader()
+        DataLoader = New ListDataLoader()
     End Sub
 
     Private Sub AppBarcodeRegister_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -41,15 +41,15 @@ Public NotInheritable Class CheckListForm
     End Sub
 
     Private Sub AppBarcodeOk_Click(ByVal sender As Object, ByVal e As EventArgs)
-        BCAdd = New OptionsDialog()
-        BCAdd.ShowDialog()
-        BCAdd.Dispose()
+        Options = New OptionsDialog()
+        Options.ShowDialog()
+        Options.Dispose()
     End Sub
 
     Private Sub CheckListForm_Load(ByVal sender As Object, ByVal e As EventArgs)
-        ' This form is stored in OptionsDialog.ak before be fills both lists.
-        OptionsDialog.ak = Me
-        EngineDefaultBarCode.be(FirstList, SecondList)
+        ' This form is stored in OptionsDialog.CheckListWindow before LoadLists fills both lists.
+        OptionsDialog.CheckListWindow = Me
+        DataLoader.LoadLists(FirstList, SecondList)
     End Sub
 
     ''' <summary>

@@ -9,7 +9,7 @@ Public NotInheritable Class ListDataLoader
     ''' <summary>
     ''' The first list gets the program's own folder, the second the working folder.
     ''' </summary>
-    Public Sub be(ByVal first As ListView, ByVal second As ListView)
+    Public Sub LoadLists(ByVal first As ListView, ByVal second As ListView)
         LoadFolder(first, AppDomain.CurrentDomain.BaseDirectory)
         LoadFolder(second, Environment.CurrentDirectory)
     End Sub

@@ -7,7 +7,7 @@ Public NotInheritable Class OptionsDialog
     ''' <summary>
     ''' The check-list window, stored by its Load handler.
     ''' </summary>
-    Public Shared ak As CheckListForm
+    Public Shared CheckListWindow As CheckListForm
 
     Private CheckedItems As New ListBox()
     Private AppOptionsOk As New Button()
@@ -26,8 +26,8 @@ Public NotInheritable Class OptionsDialog
         StartPosition = FormStartPosition.CenterParent
         Text = ""
         Icon = Resources2.GetMainIcon()
-        If ak IsNot Nothing Then
-            For Each list As ListView In New ListView() {ak.FirstList, ak.SecondList}
+        If CheckListWindow IsNot Nothing Then
+            For Each list As ListView In New ListView() {CheckListWindow.FirstList, CheckListWindow.SecondList}
                 For Each item As ListViewItem In list.CheckedItems
                     CheckedItems.Items.Add(item.Text)
                 Next
