@@ -8,7 +8,7 @@ Public NotInheritable Class HardwareInfo
     ''' Each query returns the first non-null value of its WMI property, or empty when none is found
     ''' or the query fails.
     ''' </summary>
-    Public Shared Function QueryFirstValue() As String
+    Public Shared Function GetProcessorId() As String
 
         Try
 
@@ -32,7 +32,7 @@ Public NotInheritable Class HardwareInfo
 
     End Function
 
-    Public Shared Function QueryFirstMatchValue() As String
+    Public Shared Function GetBaseBoardSerial() As String
 
         Try
 
@@ -56,7 +56,7 @@ Public NotInheritable Class HardwareInfo
     End Function
 
 
-    Public Shared Function QuerySecondMatchValue() As String
+    Public Shared Function GetBiosSerial() As String
 
         Try
 
@@ -76,7 +76,7 @@ Public NotInheritable Class HardwareInfo
 
     End Function
 
-    Public Shared Function QueryFirstAltValue() As String
+    Public Shared Function GetDiskSerial() As String
 
         Try
 
