@@ -32,8 +32,7 @@ Public NotInheritable Class ProcessHelper
                         SerialDataReady += 1
                         If SerialDataReady = 3 Then
                             Dim SerialDataFinalResult() As String = SerialDataLine.Split(":")
-                            Dim TimeResult As String = SerialDataFinalResult(1)
-                            Return TimeResult.ToString
+                            Return SerialDataFinalResult(1)
                         End If
                     End If
                 Loop
