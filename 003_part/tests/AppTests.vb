@@ -32,7 +32,7 @@ Public Class AppTests
         If failure(0) IsNot Nothing Then Throw New Exception(failure(0).Message, failure(0))
     End Sub
 
-    ' S1: the program's start creates MainForm, which shows its declared tool strip, list and status strip.
+    ' The program's start creates MainForm, which shows its declared tool strip, list and status strip.
     <Fact>
     Public Sub Start_OpensTheMainWindowWithItsControls()
         Dim appType As Type = GetType(MainForm).Assembly.GetType("My.MyApplication")
@@ -49,7 +49,7 @@ Public Class AppTests
         End Using
     End Sub
 
-    ' S2: the bar-code button opens the check-list window with both lists loaded; checking a row
+    ' The bar-code button opens the check-list window with both lists loaded; checking a row
     ' blanks its size, unchecking restores it; OK opens the options dialog with the checked row.
     <Fact>
     Public Sub BarCodeButton_OpensTheCheckListAndItsOkOpensTheOptions()
@@ -76,7 +76,7 @@ Public Class AppTests
         Rethrow(checkList)
     End Sub
 
-    ' S3: the copyright picture opens the about window: version line, and no serial while unlicensed.
+    ' The copyright picture opens the about window: version line, and no serial while unlicensed.
     <Fact>
     Public Sub CopyRight_OpensTheAboutWindowWithoutSerial()
         Dim about As Exception() = WhenOpen(Of AboutForm)(
@@ -115,7 +115,7 @@ Public Class AppTests
     ' A server name with other characters never reaches cmd.exe's command line.
     <Fact>
     Public Sub RunCommandAndReadField_RefusesOtherCharacters()
-        Dim marker As String = Path.Combine(Path.GetTempPath(), "h003-marker-" & Guid.NewGuid().ToString("N"))
+        Dim marker As String = Path.Combine(Path.GetTempPath(), "ping-marker-" & Guid.NewGuid().ToString("N"))
         Assert.Equal("", ProcessHelper.RunCommandAndReadField("localhost;touch " & marker & ";"))
         Assert.False(File.Exists(marker))
     End Sub
