@@ -15,7 +15,7 @@ Partial Class MainForm
 
     Private ToolStrip1 As System.Windows.Forms.ToolStrip
     Private StatusStrip1 As System.Windows.Forms.StatusStrip
-    Private ExportCSV As System.Windows.Forms.SplitContainer
+    Private MainSplitContainer As System.Windows.Forms.SplitContainer
     Private be_Toolbar As System.Windows.Forms.Button
     Private be_WorkPath As System.Windows.Forms.Button
     Private be_ConfigFile As System.Windows.Forms.Button
@@ -117,7 +117,7 @@ Partial Class MainForm
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.ExportVersion = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ExportWeb = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.ExportCSV = New System.Windows.Forms.SplitContainer()
+        Me.MainSplitContainer = New System.Windows.Forms.SplitContainer()
         Me.be_Toolbar = New System.Windows.Forms.Button()
         Me.be_WorkPath = New System.Windows.Forms.Button()
         Me.be_ConfigFile = New System.Windows.Forms.Button()
@@ -164,9 +164,9 @@ Partial Class MainForm
         Me.ExportBarTimer = New System.Windows.Forms.Timer(Me.components)
         Me.ToolStrip1.SuspendLayout()
         Me.StatusStrip1.SuspendLayout()
-        Me.ExportCSV.Panel1.SuspendLayout()
-        Me.ExportCSV.Panel2.SuspendLayout()
-        Me.ExportCSV.SuspendLayout()
+        Me.MainSplitContainer.Panel1.SuspendLayout()
+        Me.MainSplitContainer.Panel2.SuspendLayout()
+        Me.MainSplitContainer.SuspendLayout()
         Me.SplitContainer1.Panel1.SuspendLayout()
         Me.SplitContainer1.Panel2.SuspendLayout()
         Me.SplitContainer1.SuspendLayout()
@@ -198,17 +198,17 @@ Partial Class MainForm
         Me.ExportWeb.Spring = True
         Me.ExportWeb.Text = ""
         '
-        'ExportCSV
+        'MainSplitContainer
         '
-        Me.ExportCSV.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ExportCSV.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
-        Me.ExportCSV.Location = New System.Drawing.Point(0, 25)
-        Me.ExportCSV.Name = "ExportCSV"
-        Me.ExportCSV.Size = New System.Drawing.Size(884, 514)
-        Me.ExportCSV.SplitterDistance = 130
-        Me.ExportCSV.TabIndex = 1
-        Me.ExportCSV.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.be_Toolbar, Me.be_WorkPath, Me.be_ConfigFile, Me.be_Data, Me.be_ClearAll, Me.CopyRight})
-        Me.ExportCSV.Panel2.Controls.Add(Me.SplitContainer1)
+        Me.MainSplitContainer.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.MainSplitContainer.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
+        Me.MainSplitContainer.Location = New System.Drawing.Point(0, 25)
+        Me.MainSplitContainer.Name = "ExportCSV"
+        Me.MainSplitContainer.Size = New System.Drawing.Size(884, 514)
+        Me.MainSplitContainer.SplitterDistance = 130
+        Me.MainSplitContainer.TabIndex = 1
+        Me.MainSplitContainer.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.be_Toolbar, Me.be_WorkPath, Me.be_ConfigFile, Me.be_Data, Me.be_ClearAll, Me.CopyRight})
+        Me.MainSplitContainer.Panel2.Controls.Add(Me.SplitContainer1)
         Dim Top As Integer = 12
         For Each Item As System.Windows.Forms.Button In New System.Windows.Forms.Button() {Me.be_Toolbar, Me.be_WorkPath, Me.be_ConfigFile, Me.be_Data, Me.be_ClearAll}
             Item.Location = New System.Drawing.Point(12, Top)
@@ -282,7 +282,7 @@ Partial Class MainForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(884, 561)
-        Me.Controls.Add(Me.ExportCSV)
+        Me.Controls.Add(Me.MainSplitContainer)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Name = "MainForm"
@@ -292,9 +292,9 @@ Partial Class MainForm
         Me.ToolStrip1.PerformLayout()
         Me.StatusStrip1.ResumeLayout(False)
         Me.StatusStrip1.PerformLayout()
-        Me.ExportCSV.Panel1.ResumeLayout(False)
-        Me.ExportCSV.Panel2.ResumeLayout(False)
-        Me.ExportCSV.ResumeLayout(False)
+        Me.MainSplitContainer.Panel1.ResumeLayout(False)
+        Me.MainSplitContainer.Panel2.ResumeLayout(False)
+        Me.MainSplitContainer.ResumeLayout(False)
         Me.SplitContainer1.Panel1.ResumeLayout(False)
         Me.SplitContainer1.Panel2.ResumeLayout(False)
         Me.SplitContainer1.ResumeLayout(False)
