@@ -1,7 +1,7 @@
 Friend Module Links
 
-    Public _firstLine As String = "http://www.servicetools.example/"
-    Public _secondLine As String = "http://www.servicetools.example/FAQ.aspx#FAQ_QuestionOne"
+    Public _homePageUrl As String = "http://www.servicetools.example/"
+    Public _faqUrl As String = "http://www.servicetools.example/FAQ.aspx#FAQ_QuestionOne"
     Public _projectUrl As String = "http://www.servicetools.example/" 'Website of the software
     ''' <summary>
     ''' Used as the about form's project link text; clicking that link opens _projectUrl.
