@@ -110,12 +110,12 @@ Partial Public NotInheritable Class MainForm
     End Sub
     Private Sub MnuUnn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuUnn.Click
 
-        ChangeItemsRendering()
+        UninstallSelectedProgram()
 
     End Sub
     Private Sub MnuRemove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRemove.Click
 
-        UnInstProcess()
+        RemoveSelectedEntry()
 
     End Sub
     Private Sub MnuDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuDetails.Click
@@ -320,7 +320,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
     Private Sub RemoveLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles RemoveLink.LinkClicked
-        UnInstProcess()
+        RemoveSelectedEntry()
     End Sub
     Private Sub RestoreProgramslist(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles RestoreLink.LinkClicked
 
@@ -335,7 +335,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
     Private Sub TaskUnninstall(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles UninstallLink.LinkClicked
 
-        ChangeItemsRendering()
+        UninstallSelectedProgram()
 
     End Sub
     Private Sub InfoDetailsLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles InfoDetailsLink.LinkClicked
@@ -368,9 +368,9 @@ Partial Public NotInheritable Class MainForm
         ' Must be paired with EndUpdate below, or the list stops repainting.
         ItemList.BeginUpdate()
 
-        Dim understandForm As MainForm2
-        understandForm = New MainForm2
-        understandForm.Show()
+        Dim waitForm As MainForm2
+        waitForm = New MainForm2
+        waitForm.Show()
         Application.DoEvents()
 
 
@@ -402,7 +402,7 @@ Partial Public NotInheritable Class MainForm
         'Update statusstrip.
         StatusLabel.Text = ResourceStrings.LookupString(892941089)
 
-        understandForm.Close()
+        waitForm.Close()
 
         ItemList.EndUpdate()
 
@@ -424,16 +424,16 @@ Partial Public NotInheritable Class MainForm
 
 
         ' After Items.Clear nothing is selected, so this disables the item actions.
-        ' showToolstripMenu then refreshes the info panel only if a selection exists.
-        undateButtonandStatusStrips()
+        ' showSelection then refreshes the info panel only if a selection exists.
+        updateButtonsAndStatusStrip()
 
-        showToolstripMenu()
+        showSelection()
 
         'Finally set the cursor back to default.
         Cursor = Cursors.Default
 
     End Sub
-    Private Sub ReName()
+    Private Sub ShowProgramInfo()
 
         ' Requires at least one selected item, since SelectedItems(0) throws when the selection is
         ' empty. The only caller checks this first.
@@ -446,7 +446,7 @@ Partial Public NotInheritable Class MainForm
     ''' Relies on the item buttons being disabled when nothing is selected, because SelectedItems(0)
     ''' is read without a check.
     ''' </summary>
-    Private Sub ChangeItemsRendering()
+    Private Sub UninstallSelectedProgram()
 
         Dim clickedProgram As ListViewItem = ItemList.SelectedItems(0)
 
@@ -459,8 +459,8 @@ Partial Public NotInheritable Class MainForm
         End Try
 
         Application.DoEvents()
-        Dim waitForm As New MainForm3
-        waitForm.ShowDialog()
+        Dim leftoversForm As New MainForm3
+        leftoversForm.ShowDialog()
         Application.DoEvents()
         'Try to detect existance of the program after the user is back in the program.
         'If not detected, refresh.
@@ -482,10 +482,10 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
     ''' <summary>
-    ''' Same selection precondition as ChangeItemsRendering. The list is refreshed only when
+    ''' Same selection precondition as UninstallSelectedProgram. The list is refreshed only when
     ''' UninstallProgram reports success.
     ''' </summary>
-    Private Sub UnInstProcess()
+    Private Sub RemoveSelectedEntry()
 
         If MessageBox.Show(ResourceStrings.LookupString(892940830) _
                            & ItemList.SelectedItems(0).Text & ResourceStrings.LookupString(892940821), _
@@ -496,9 +496,9 @@ Partial Public NotInheritable Class MainForm
         End If
 
     End Sub
-    Private Sub undateButtonandStatusStrips()
+    Private Sub updateButtonsAndStatusStrip()
 
-        ' This method only ever disables actions. They are enabled again only in showToolstripMenu
+        ' This method only ever disables actions. They are enabled again only in showSelection
         ' when a selection exists.
         If ItemList.SelectedItems.Count = 0 Then
             availableProgramOperations = False
@@ -512,12 +512,12 @@ Partial Public NotInheritable Class MainForm
         RemoveLink.Enabled = availableProgramOperations
 
     End Sub
-    Private Sub showToolstripMenu()
+    Private Sub showSelection()
 
         If ItemList.SelectedItems.Count > 0 Then
 
             'Change Values
-            ReName()
+            ShowProgramInfo()
 
             'Set form fields
             availableProgramOperations = True
@@ -527,7 +527,7 @@ Partial Public NotInheritable Class MainForm
             ItemList.Focus()
         Else
             ' Nothing is selected, also when the code took the selection away: disables the actions.
-            undateButtonandStatusStrips()
+            updateButtonsAndStatusStrip()
         End If
 
         MnuUnn.Enabled = availableProgramOperations
@@ -542,20 +542,20 @@ Partial Public NotInheritable Class MainForm
         ListViewItemComparer.SortListView(ItemList, e)
     End Sub
     Private Sub ListOne_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ItemList.MouseUp
-        undateButtonandStatusStrips()
+        updateButtonsAndStatusStrip()
     End Sub
     Private Sub ListOne_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemList.SelectedIndexChanged
-        showToolstripMenu()
+        showSelection()
     End Sub
     Private Sub ReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ReportsLink.LinkClicked
         Dim ShowLogs As New ResultsForm
         ShowLogs.ShowDialog()
     End Sub
     Private Sub rclkmenu_unn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_unn.Click
-        ChangeItemsRendering()
+        UninstallSelectedProgram()
     End Sub
     Private Sub rclkmenu_unninst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_unninst.Click
-        UnInstProcess()
+        RemoveSelectedEntry()
     End Sub
     Private Sub rclkmenu_details_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_details.Click
         Dim detailsForm As New ItemListForm
