@@ -236,7 +236,7 @@ Partial Public NotInheritable Class MainForm
         loadTsk()
 
     End Sub
-    Private Sub ShutDownToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuExit.Click
+    Private Sub MnuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuExit.Click
 
         MainForm_FormClosed(Nothing, Nothing)
 
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class MainForm
         End Try
 
     End Sub
-    Private Sub TaskUnninstall(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles UninstallLink.LinkClicked
+    Private Sub UninstallLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles UninstallLink.LinkClicked
 
         UninstallSelectedProgram()
 
@@ -472,7 +472,7 @@ Partial Public NotInheritable Class MainForm
         btnSortCliCk.Text = ItemList.Items.Count & ResourceStrings.LookupString(892940910)
 
     End Sub
-    Private Sub TimerChangeitemsrenderingChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         ' Disposing the timer makes this handler run only once.
         Timer1.Dispose()
@@ -538,16 +538,16 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub lv_Column_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ItemList.ColumnClick
+    Private Sub ItemList_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ItemList.ColumnClick
         ListViewItemComparer.SortListView(ItemList, e)
     End Sub
-    Private Sub ListOne_MouseUpEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ItemList.MouseUp
+    Private Sub ItemList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ItemList.MouseUp
         updateButtonsAndStatusStrip()
     End Sub
-    Private Sub ListOne_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemList.SelectedIndexChanged
+    Private Sub ItemList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemList.SelectedIndexChanged
         showSelection()
     End Sub
-    Private Sub ReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ReportsLink.LinkClicked
+    Private Sub ReportsLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ReportsLink.LinkClicked
         Dim ShowLogs As New ResultsForm
         ShowLogs.ShowDialog()
     End Sub
@@ -564,7 +564,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub rclkmenu_refrsh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_refrsh.Click
         rebuildListview()
     End Sub
-    Private Sub MnuLstAsPrb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_export.Click
+    Private Sub rclkmenu_export_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_export.Click
         exportTsk()
     End Sub
     Private Sub ImportList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_import.Click
@@ -574,7 +574,7 @@ Partial Public NotInheritable Class MainForm
         MainForm_FormClosed(Nothing, Nothing)
         Application.Exit()
     End Sub
-    Private Sub PrbWrn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuAbout.Click
+    Private Sub MnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuAbout.Click
         Dim aboutBox As New AboutForm
         aboutBox.ShowDialog(Me)
     End Sub
