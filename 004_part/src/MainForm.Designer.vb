@@ -74,7 +74,7 @@ Partial Class MainForm
         Me.rclkmenu_exit = New System.Windows.Forms.ToolStripMenuItem()
         Me.LargeImageList = New System.Windows.Forms.ImageList(Me.components)
         Me.SIZE16_ICONSMALLIMGLIST = New System.Windows.Forms.ImageList(Me.components)
-        Me.btnSortCliCk = New System.Windows.Forms.Button()
+        Me.btnProgramCount = New System.Windows.Forms.Button()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.SaveTitlsDialoge = New System.Windows.Forms.SaveFileDialog()
         Me.LoadTitlsDiag = New System.Windows.Forms.OpenFileDialog()
@@ -249,7 +249,7 @@ Partial Class MainForm
         'MainForm_SplitContainer.Panel2
         '
         Me.MainForm_SplitContainer.Panel2.Controls.Add(Me.ItemList)
-        Me.MainForm_SplitContainer.Panel2.Controls.Add(Me.btnSortCliCk)
+        Me.MainForm_SplitContainer.Panel2.Controls.Add(Me.btnProgramCount)
         Me.MainForm_SplitContainer.Size = New System.Drawing.Size(774, 516)
         Me.MainForm_SplitContainer.SplitterDistance = 217
         Me.MainForm_SplitContainer.TabIndex = 2
@@ -565,16 +565,16 @@ Partial Class MainForm
         Me.SIZE16_ICONSMALLIMGLIST.ImageSize = New System.Drawing.Size(16, 16)
         Me.SIZE16_ICONSMALLIMGLIST.TransparentColor = System.Drawing.Color.Transparent
         '
-        'btnSortCliCk
+        'btnProgramCount
         '
-        Me.btnSortCliCk.Dock = System.Windows.Forms.DockStyle.Top
-        Me.btnSortCliCk.Enabled = False
-        Me.btnSortCliCk.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnSortCliCk.Location = New System.Drawing.Point(0, 0)
-        Me.btnSortCliCk.Name = ResourceStrings.LookupString(892943019)
-        Me.btnSortCliCk.Size = New System.Drawing.Size(551, 23)
-        Me.btnSortCliCk.TabIndex = 1
-        Me.btnSortCliCk.UseVisualStyleBackColor = True
+        Me.btnProgramCount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.btnProgramCount.Enabled = False
+        Me.btnProgramCount.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnProgramCount.Location = New System.Drawing.Point(0, 0)
+        Me.btnProgramCount.Name = ResourceStrings.LookupString(892943019)
+        Me.btnProgramCount.Size = New System.Drawing.Size(551, 23)
+        Me.btnProgramCount.TabIndex = 1
+        Me.btnProgramCount.UseVisualStyleBackColor = True
         '
         'MainForm
         '
@@ -650,7 +650,7 @@ Partial Class MainForm
     Private WithEvents SaveTitlsDialoge As System.Windows.Forms.SaveFileDialog
     Private WithEvents LoadTitlsDiag As System.Windows.Forms.OpenFileDialog
     Private WithEvents SIZE16_ICONSMALLIMGLIST As System.Windows.Forms.ImageList
-    Private WithEvents btnSortCliCk As System.Windows.Forms.Button
+    Private WithEvents btnProgramCount As System.Windows.Forms.Button
     Private WithEvents ColHead_Name As System.Windows.Forms.ColumnHeader
     Private WithEvents ColHead_size As System.Windows.Forms.ColumnHeader
     Private WithEvents ColHead_ico As System.Windows.Forms.ColumnHeader

@@ -397,7 +397,7 @@ Partial Public NotInheritable Class MainForm
 
 
         'Update Button.
-        btnSortCliCk.Text = ResourceStrings.LookupString(892941057) & CStr(ItemList.Items.Count)
+        btnProgramCount.Text = ResourceStrings.LookupString(892941057) & CStr(ItemList.Items.Count)
 
         'Update statusstrip.
         StatusLabel.Text = ResourceStrings.LookupString(892941089)
@@ -469,7 +469,7 @@ Partial Public NotInheritable Class MainForm
         End If
 
 
-        btnSortCliCk.Text = ItemList.Items.Count & ResourceStrings.LookupString(892940910)
+        btnProgramCount.Text = ItemList.Items.Count & ResourceStrings.LookupString(892940910)
 
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

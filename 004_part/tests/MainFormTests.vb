@@ -130,7 +130,7 @@ Public Class MainFormTests
             Assert.Equal("/bin/true", beta.SubItems(3).Text)
             Assert.Equal("betaapp", beta.SubItems(4).Text.ToLowerInvariant())
             WaitFor(Function() beta.SubItems(1).Text = "8.0")
-            Assert.EndsWith("2", DirectCast(Ctl(form, "btnSortCliCk"), Button).Text)
+            Assert.EndsWith("2", DirectCast(Ctl(form, "btnProgramCount"), Button).Text)
             Assert.False(DirectCast(Ctl(form, "MnuUnn"), ToolStripButton).Enabled)
 
             beta.Selected = True
