@@ -63,7 +63,7 @@ Partial Class MainForm
         Me.ColHead_KB = New System.Windows.Forms.ColumnHeader()
         Me.ContextMenuUnn = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.rclkmenu_unn = New System.Windows.Forms.ToolStripMenuItem()
-        Me.rclkmenu_unninst = New System.Windows.Forms.ToolStripMenuItem()
+        Me.rclkmenu_remove = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.rclkmenu_details = New System.Windows.Forms.ToolStripMenuItem()
         Me.rclkmenu_refrsh = New System.Windows.Forms.ToolStripMenuItem()
@@ -492,7 +492,7 @@ Partial Class MainForm
         '
         'ContextMenuUnn
         '
-        Me.ContextMenuUnn.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.rclkmenu_unn, Me.rclkmenu_unninst, Me.ToolStripSeparator4, Me.rclkmenu_details, Me.rclkmenu_refrsh, Me.ToolStripSeparator5, Me.rclkmenu_export, Me.rclkmenu_import, Me.ToolStripSeparator6, Me.rclkmenu_exit})
+        Me.ContextMenuUnn.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.rclkmenu_unn, Me.rclkmenu_remove, Me.ToolStripSeparator4, Me.rclkmenu_details, Me.rclkmenu_refrsh, Me.ToolStripSeparator5, Me.rclkmenu_export, Me.rclkmenu_import, Me.ToolStripSeparator6, Me.rclkmenu_exit})
         Me.ContextMenuUnn.Name = ResourceStrings.LookupString(892943332)
         Me.ContextMenuUnn.Size = New System.Drawing.Size(159, 176)
         '
@@ -502,11 +502,11 @@ Partial Class MainForm
         Me.rclkmenu_unn.Size = New System.Drawing.Size(158, 22)
         Me.rclkmenu_unn.Text = ResourceStrings.LookupString(892941621)
         '
-        'rclkmenu_unninst
+        'rclkmenu_remove
         '
-        Me.rclkmenu_unninst.Name = ResourceStrings.LookupString(892943280)
-        Me.rclkmenu_unninst.Size = New System.Drawing.Size(158, 22)
-        Me.rclkmenu_unninst.Text = ResourceStrings.LookupString(892941815)
+        Me.rclkmenu_remove.Name = ResourceStrings.LookupString(892943280)
+        Me.rclkmenu_remove.Size = New System.Drawing.Size(158, 22)
+        Me.rclkmenu_remove.Text = ResourceStrings.LookupString(892941815)
         '
         'ToolStripSeparator4
         '
@@ -662,7 +662,7 @@ Partial Class MainForm
     Public WithEvents StatusLabel As System.Windows.Forms.ToolStripStatusLabel
     Private WithEvents ContextMenuUnn As System.Windows.Forms.ContextMenuStrip
     Private WithEvents rclkmenu_unn As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents rclkmenu_unninst As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents rclkmenu_remove As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Private WithEvents rclkmenu_details As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents rclkmenu_refrsh As System.Windows.Forms.ToolStripMenuItem

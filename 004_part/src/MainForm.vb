@@ -554,7 +554,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub rclkmenu_unn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_unn.Click
         UninstallSelectedProgram()
     End Sub
-    Private Sub rclkmenu_unninst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_unninst.Click
+    Private Sub rclkmenu_remove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_remove.Click
         RemoveSelectedEntry()
     End Sub
     Private Sub rclkmenu_details_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rclkmenu_details.Click
