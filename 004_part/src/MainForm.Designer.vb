@@ -55,12 +55,12 @@ Partial Class MainForm
         Me.UninstallLink = New System.Windows.Forms.LinkLabel()
         Me.ItemList = New System.Windows.Forms.ListView()
         Me.ColHead_Name = New System.Windows.Forms.ColumnHeader()
-        Me.ColHead_size = New System.Windows.Forms.ColumnHeader()
-        Me.ColHead_ico = New System.Windows.Forms.ColumnHeader()
-        Me.ColHead_mkr = New System.Windows.Forms.ColumnHeader()
+        Me.ColHead_Version = New System.Windows.Forms.ColumnHeader()
+        Me.ColHead_Publisher = New System.Windows.Forms.ColumnHeader()
+        Me.ColHead_Uninstall = New System.Windows.Forms.ColumnHeader()
         Me.ColHeadUppath = New System.Windows.Forms.ColumnHeader()
         Me.ColHeadUnPath = New System.Windows.Forms.ColumnHeader()
-        Me.ColHead_KB = New System.Windows.Forms.ColumnHeader()
+        Me.ColHead_InstallLocation = New System.Windows.Forms.ColumnHeader()
         Me.ContextMenuUnn = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.rclkmenu_unn = New System.Windows.Forms.ToolStripMenuItem()
         Me.rclkmenu_remove = New System.Windows.Forms.ToolStripMenuItem()
@@ -446,7 +446,7 @@ Partial Class MainForm
         '
         'ItemList
         '
-        Me.ItemList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColHead_Name, Me.ColHead_size, Me.ColHead_ico, Me.ColHead_mkr, Me.ColHeadUppath, Me.ColHeadUnPath, Me.ColHead_KB})
+        Me.ItemList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColHead_Name, Me.ColHead_Version, Me.ColHead_Publisher, Me.ColHead_Uninstall, Me.ColHeadUppath, Me.ColHeadUnPath, Me.ColHead_InstallLocation})
         Me.ItemList.ContextMenuStrip = Me.ContextMenuUnn
         Me.ItemList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ItemList.FullRowSelect = True
@@ -464,19 +464,19 @@ Partial Class MainForm
         Me.ColHead_Name.Text = ResourceStrings.LookupString(892943215)
         Me.ColHead_Name.Width = 300
         '
-        'ColHead_size
+        'ColHead_Version
         '
-        Me.ColHead_size.Text = ResourceStrings.LookupString(892943202)
-        Me.ColHead_size.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ColHead_size.Width = 75
+        Me.ColHead_Version.Text = ResourceStrings.LookupString(892943202)
+        Me.ColHead_Version.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ColHead_Version.Width = 75
         '
-        'ColHead_ico
+        'ColHead_Publisher
         '
-        Me.ColHead_ico.Text = ResourceStrings.LookupString(892943121)
+        Me.ColHead_Publisher.Text = ResourceStrings.LookupString(892943121)
         '
-        'ColHead_mkr
+        'ColHead_Uninstall
         '
-        Me.ColHead_mkr.Text = ResourceStrings.LookupString(892943161)
+        Me.ColHead_Uninstall.Text = ResourceStrings.LookupString(892943161)
         '
         'ColHeadUppath
         '
@@ -486,9 +486,9 @@ Partial Class MainForm
         '
         Me.ColHeadUnPath.Text = ResourceStrings.LookupString(892943311)
         '
-        'ColHead_KB
+        'ColHead_InstallLocation
         '
-        Me.ColHead_KB.Text = ResourceStrings.LookupString(892943348)
+        Me.ColHead_InstallLocation.Text = ResourceStrings.LookupString(892943348)
         '
         'ContextMenuUnn
         '
@@ -652,9 +652,9 @@ Partial Class MainForm
     Private WithEvents SIZE16_ICONSMALLIMGLIST As System.Windows.Forms.ImageList
     Private WithEvents btnProgramCount As System.Windows.Forms.Button
     Private WithEvents ColHead_Name As System.Windows.Forms.ColumnHeader
-    Private WithEvents ColHead_size As System.Windows.Forms.ColumnHeader
-    Private WithEvents ColHead_ico As System.Windows.Forms.ColumnHeader
-    Private WithEvents ColHead_mkr As System.Windows.Forms.ColumnHeader
+    Private WithEvents ColHead_Version As System.Windows.Forms.ColumnHeader
+    Private WithEvents ColHead_Publisher As System.Windows.Forms.ColumnHeader
+    Private WithEvents ColHead_Uninstall As System.Windows.Forms.ColumnHeader
     Private WithEvents ColHeadUppath As System.Windows.Forms.ColumnHeader
     Private WithEvents ColHeadUnPath As System.Windows.Forms.ColumnHeader
     Public WithEvents ItemList As System.Windows.Forms.ListView
@@ -671,7 +671,7 @@ Partial Class MainForm
     Private WithEvents rclkmenu_import As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
     Private WithEvents rclkmenu_exit As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents ColHead_KB As System.Windows.Forms.ColumnHeader
+    Private WithEvents ColHead_InstallLocation As System.Windows.Forms.ColumnHeader
     Private WithEvents lblBackupInfo As System.Windows.Forms.Label
     Private WithEvents MnuAbout As System.Windows.Forms.ToolStripButton
     Private WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
