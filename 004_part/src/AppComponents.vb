@@ -1,12 +1,12 @@
 ''' <summary>
 ''' Finds what a program left behind after its uninstall: registry keys, files and folders named
-''' after it, listed in the leftovers window (FakeFormHandle) checked, with the type text in column 2
+''' after it, listed in the leftovers window (LeftoversForm) checked, with the type text in column 2
 ''' and the icon of _iconList (0 folder, 1 file, 2 registry key, 3 program file).
 ''' </summary>
 Public NotInheritable Class AppComponents
 
-    Public Shared FakeFormHandle As MainForm3
-    Public Shared PubFnc_width As Integer
+    Public Shared LeftoversForm As MainForm3
+    Public Shared FormWidth As Integer
 
     Private ReadOnly _name As String
     Private ReadOnly _installLocation As String
@@ -89,7 +89,7 @@ Public NotInheritable Class AppComponents
     ''' <summary>
     ''' Deletes the key at keyPath (hive name first) with all it holds; True once it is gone.
     ''' </summary>
-    Public Function coLeftOverRegistryClean(ByVal keyPath As String) As Boolean
+    Public Function DeleteRegistryKey(ByVal keyPath As String) As Boolean
         Dim root As Microsoft.Win32.RegistryKey = Nothing
         Dim subPath As String = SplitKeyPath(keyPath, root)
         If root Is Nothing Then Return False
@@ -146,7 +146,7 @@ Public NotInheritable Class AppComponents
     ''' skipped.
     ''' </summary>
     Private Sub AddEntry(ByVal path As String, ByVal type As String, ByVal imageIndex As Integer)
-        Dim list As ListView = FakeFormHandle._entryList
+        Dim list As ListView = LeftoversForm._entryList
         For Each existing As ListViewItem In list.Items
             If String.Equals(existing.Text, path, StringComparison.OrdinalIgnoreCase) Then Return
         Next

@@ -5,7 +5,7 @@ Module FileDialogHelper
 
 #Region " Variables "
 
-    Public _sizeWarningShown As Boolean
+    Public _backupSaved As Boolean
 
 #End Region
 
@@ -42,7 +42,7 @@ Module FileDialogHelper
                     ' Only a file over 30 MiB takes the first branch. 31,457,280 bytes is exactly
                     ' 30 and goes to the error message, as does a missing file.
                     If info.Exists AndAlso info.Length / 1024 / 1024 > 30 Then
-                        _sizeWarningShown = True
+                        _backupSaved = True
                         statusLabel.Text = ResourceStrings.LookupString(892944040)
                         If askToOpen Then
                             If MessageBox.Show(ResourceStrings.LookupString(892928376), ResourceStrings.LookupString(892928468), MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk) = DialogResult.Yes Then

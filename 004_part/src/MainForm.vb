@@ -52,7 +52,7 @@ Partial Public NotInheritable Class MainForm
 
         'Set controls as Form
         ItemListForm._dialogContext = Me
-        MainForm3.AppState = Me
+        MainForm3.MainWindow = Me
         ResultsForm._resultsContext = Me
 
         registrySettings = New StartupRegistry
@@ -62,7 +62,7 @@ Partial Public NotInheritable Class MainForm
         suppressRebuild = True
 
         ItemListForm._dialogContext = Me
-        MainForm3.AppState = Me
+        MainForm3.MainWindow = Me
 
         registrySettings = New StartupRegistry
 

@@ -1,8 +1,8 @@
 Partial Public NotInheritable Class MainForm3
 
-  Public Shared AppState As MainForm
+  Public Shared MainWindow As MainForm
 
-  Private Backgound As AppComponents
+  Private LeftoverFinder As AppComponents
 
   Private BackThread As System.Threading.Thread
 
@@ -23,14 +23,14 @@ Partial Public NotInheritable Class MainForm3
   End Sub
 
   Private Sub LeftOversForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' This runs on Load. AppState.ItemList must have a selected item with at least seven subitems,
+    ' This runs on Load. MainWindow.ItemList must have a selected item with at least seven subitems,
     ' since indexes 4, 5 and 6 are read.
-    Dim itm As ListViewItem = AppState.ItemList.SelectedItems.Item(0)
-    AppComponents.FakeFormHandle = Me
+    Dim itm As ListViewItem = MainWindow.ItemList.SelectedItems.Item(0)
+    AppComponents.LeftoversForm = Me
     lblName.Text = itm.Text
-    lblFiles.ImageList = AppState.LargeImageList
+    lblFiles.ImageList = MainWindow.LargeImageList
     lblFiles.ImageIndex = itm.ImageIndex
-    Backgound = New AppComponents(itm.Text, itm.SubItems(6).Text, itm.SubItems(4).Text, itm.SubItems(5).Text)
+    LeftoverFinder = New AppComponents(itm.Text, itm.SubItems(6).Text, itm.SubItems(4).Text, itm.SubItems(5).Text)
   End Sub
 
 
@@ -70,12 +70,12 @@ Partial Public NotInheritable Class MainForm3
     Dim LVItemIF As Integer
     ' The backup prompt is shown at most once per click, and only when a checked item is a
     ' registry entry. It always comes before anything is deleted.
-    If Not FileDialogHelper._sizeWarningShown Then
+    If Not FileDialogHelper._backupSaved Then
       For Each LVItem As ListViewItem In LVItems
         If LVItem.SubItems(2).Text = LookupString(892939550) Then
           If MessageBox.Show(LookupString(892939533), LookupString(892939769), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Me.Cursor = Cursors.WaitCursor
-            FileDialogHelper.SaveAndVerifyFile(SaveFileDialog, AppState.StatusLabel, False)
+            FileDialogHelper.SaveAndVerifyFile(SaveFileDialog, MainWindow.StatusLabel, False)
             Me.Cursor = Cursors.Default
           End If
           Exit For
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class MainForm3
         End If
         Select Case itm.SubItems(2).Text
           Case LookupString(892939550)
-            If Backgound.coLeftOverRegistryClean(itm.Text) Then
+            If LeftoverFinder.DeleteRegistryKey(itm.Text) Then
               itm.Remove()
             End If
           Case LookupString(892939707), LookupString(892939690), LookupString(892939354)
@@ -203,7 +203,7 @@ Partial Public NotInheritable Class MainForm3
   End Sub
 
   Private Sub LeftOversResizing(ByVal sender As System.Object, ByVal e As System.EventArgs)
-    AppComponents.PubFnc_width = Me.Width
+    AppComponents.FormWidth = Me.Width
     If Me.WindowState = FormWindowState.Maximized Then
       Dim lx As Byte
       For lx = 0 To CByte(_entryList.Columns.Count - 1)
@@ -243,8 +243,8 @@ Partial Public NotInheritable Class MainForm3
 
 
   Private Sub StartScanningLeftovers()
-    Backgound.LeftOversSearcherRegFolders()
-    Backgound.LeftOversSearcherFileFolders()
+    LeftoverFinder.LeftOversSearcherRegFolders()
+    LeftoverFinder.LeftOversSearcherFileFolders()
     Application.DoEvents()
     btnRefresh.Text = LookupString(892938942)
     ' The window closes when nothing is checked after a scan, even if unchecked entries were
