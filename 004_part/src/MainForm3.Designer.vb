@@ -18,7 +18,7 @@ Partial Class MainForm3
   Private chkSelectAll As System.Windows.Forms.CheckBox
   Private btnRefresh As System.Windows.Forms.Button
   Private btnClear As System.Windows.Forms.Button
-  Private btnSearch As System.Windows.Forms.Button
+  Private btnOpen As System.Windows.Forms.Button
   Private btnCancel As System.Windows.Forms.Button
   Private Timer As System.Windows.Forms.Timer
   Private SaveFileDialog As System.Windows.Forms.SaveFileDialog
@@ -46,7 +46,7 @@ Partial Class MainForm3
     Me.chkSelectAll = New System.Windows.Forms.CheckBox()
     Me.btnRefresh = New System.Windows.Forms.Button()
     Me.btnClear = New System.Windows.Forms.Button()
-    Me.btnSearch = New System.Windows.Forms.Button()
+    Me.btnOpen = New System.Windows.Forms.Button()
     Me.btnCancel = New System.Windows.Forms.Button()
     Me.Timer = New System.Windows.Forms.Timer(Me.components)
     Me.SaveFileDialog = New System.Windows.Forms.SaveFileDialog()
@@ -101,8 +101,8 @@ Partial Class MainForm3
     Me._entryList.TabIndex = 2
     Me._entryList.UseCompatibleStateImageBehavior = False
     Me._entryList.View = System.Windows.Forms.View.Details
-    AddHandler Me._entryList.SelectedIndexChanged, AddressOf Me.ToggingBtnsSearch
-    AddHandler Me._entryList.DoubleClick, AddressOf Me.ListView1_DoubleClick
+    AddHandler Me._entryList.SelectedIndexChanged, AddressOf Me.EntryList_SelectedIndexChanged
+    AddHandler Me._entryList.DoubleClick, AddressOf Me.EntryList_DoubleClick
     AddHandler Me._entryList.ColumnClick, AddressOf Me.ColumnClicked
     '
     'colFilename
@@ -172,16 +172,16 @@ Partial Class MainForm3
     Me.btnClear.UseVisualStyleBackColor = True
     AddHandler Me.btnClear.Click, AddressOf Me.btnClear_Click
     '
-    'btnSearch
+    'btnOpen
     '
-    Me.btnSearch.Enabled = False
-    Me.btnSearch.Location = New System.Drawing.Point(488, 403)
-    Me.btnSearch.Name = LookupString(892940079)
-    Me.btnSearch.Size = New System.Drawing.Size(75, 23)
-    Me.btnSearch.TabIndex = 7
-    Me.btnSearch.Text = LookupString(892940065)
-    Me.btnSearch.UseVisualStyleBackColor = True
-    AddHandler Me.btnSearch.Click, AddressOf Me.OpenRegEdit
+    Me.btnOpen.Enabled = False
+    Me.btnOpen.Location = New System.Drawing.Point(488, 403)
+    Me.btnOpen.Name = LookupString(892940079)
+    Me.btnOpen.Size = New System.Drawing.Size(75, 23)
+    Me.btnOpen.TabIndex = 7
+    Me.btnOpen.Text = LookupString(892940065)
+    Me.btnOpen.UseVisualStyleBackColor = True
+    AddHandler Me.btnOpen.Click, AddressOf Me.OpenSelectedEntry
     '
     'btnCancel
     '
@@ -195,7 +195,7 @@ Partial Class MainForm3
     '
     'Timer
     '
-    AddHandler Me.Timer.Tick, AddressOf Me.BlocIsOver
+    AddHandler Me.Timer.Tick, AddressOf Me.Timer_Tick
     '
     'MainForm3
     '
@@ -203,7 +203,7 @@ Partial Class MainForm3
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
     Me.ClientSize = New System.Drawing.Size(655, 460)
     Me.Controls.Add(Me.btnCancel)
-    Me.Controls.Add(Me.btnSearch)
+    Me.Controls.Add(Me.btnOpen)
     Me.Controls.Add(Me.btnClear)
     Me.Controls.Add(Me.btnRefresh)
     Me.Controls.Add(Me.chkSelectAll)
@@ -217,8 +217,8 @@ Partial Class MainForm3
     Me.Name = LookupString(892940244)
     Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
     Me.Text = LookupString(892940244)
-    AddHandler Me.Load, AddressOf Me.LeftOversForm_Shown
-    AddHandler Me.FormClosed, AddressOf Me.LogExtender_FormClosed
+    AddHandler Me.Load, AddressOf Me.LeftOversForm_Load
+    AddHandler Me.FormClosed, AddressOf Me.LeftOversForm_FormClosed
     AddHandler Me.Resize, AddressOf Me.LeftOversResizing
     Me.GroupBox1.ResumeLayout(False)
     Me.GroupBox1.PerformLayout()

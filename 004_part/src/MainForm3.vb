@@ -9,11 +9,11 @@ Partial Public NotInheritable Class MainForm3
   Public Sub New()
 
     InitializeComponent()
-    AppComponentsSetRefresher()
+    InitializeUIElements()
 
   End Sub
 
-  Private Sub AppComponentsSetRefresher()
+  Private Sub InitializeUIElements()
     Me.Text = AppInfo.GetTitle()
     Me.Icon = AppResources.CurrentUninstallerIcon()
     _iconList.Images.Add(AppResources.FileFinderDirectoryIcon())
@@ -22,7 +22,7 @@ Partial Public NotInheritable Class MainForm3
     _iconList.Images.Add(AppResources.TaskManagerIcon())
   End Sub
 
-  Private Sub LeftOversForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub LeftOversForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
     ' This runs on Load. MainWindow.ItemList must have a selected item with at least seven subitems,
     ' since indexes 4, 5 and 6 are read.
     Dim itm As ListViewItem = MainWindow.ItemList.SelectedItems.Item(0)
@@ -140,7 +140,7 @@ Partial Public NotInheritable Class MainForm3
     Loop While lx <= 1
     obj.Dispose()
     Application.DoEvents()
-    ' The window stays on top until the first Timer tick, when BlocIsOver clears TopMost and stops
+    ' The window stays on top until the first Timer tick, when Timer_Tick clears TopMost and stops
     ' the timer.
     TopMost = True
     Application.DoEvents()
@@ -155,8 +155,8 @@ Partial Public NotInheritable Class MainForm3
     End If
   End Sub
 
-  Private Sub OpenRegEdit(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' btnSearch is only enabled while a row is selected, so SelectedItems(0) exists here.
+  Private Sub OpenSelectedEntry(ByVal sender As Object, ByVal e As System.EventArgs)
+    ' btnOpen is only enabled while a row is selected, so SelectedItems(0) exists here.
     Select Case _entryList.SelectedItems(0).SubItems(2).Text
       Case LookupString(892939550)
         Try
@@ -190,7 +190,7 @@ Partial Public NotInheritable Class MainForm3
     Next
   End Sub
 
-  Private Sub LogExtender_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+  Private Sub LeftOversForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
     If BackThread IsNot Nothing Then
       ' After Abort, the loop keeps pumping messages until the thread reports Stopped.
       If Not BackThread.ThreadState = Threading.ThreadState.Stopped Then
@@ -219,24 +219,24 @@ Partial Public NotInheritable Class MainForm3
   End Sub
 
 
-  Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub EntryList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
     Try
       ' A double-click opens the entry as the Open button does.
-      OpenRegEdit(sender, e)
+      OpenSelectedEntry(sender, e)
     Catch
     End Try
   End Sub
 
-  Private Sub ToggingBtnsSearch(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub EntryList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
     If _entryList.SelectedItems.Count > 0 Then
-      btnSearch.Enabled = True
+      btnOpen.Enabled = True
     Else
-      btnSearch.Enabled = False
+      btnOpen.Enabled = False
     End If
   End Sub
 
 
-  Private Sub BlocIsOver(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
     Timer.Enabled = False
     Me.TopMost = False
   End Sub

@@ -199,7 +199,7 @@ Public Class LeftoversTests
         Dim prog As New Program()
         Uninstall(prog, Sub(f)
             Row(f, prog.OwnKey).Selected = True
-            Click(f, "btnSearch")
+            Click(f, "btnOpen")
             Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
                 Assert.Equal(prog.OwnKey, k.GetValue("LastKey"))
             End Using
