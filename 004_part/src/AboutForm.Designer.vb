@@ -24,8 +24,8 @@ Partial Class AboutForm
         Me.rvert_xml = New System.Windows.Forms.RichTextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.grpreg = New System.Windows.Forms.GroupBox
-        Me.TextBox2 = New System.Windows.Forms.LinkLabel
-        Me.TextBox1 = New System.Windows.Forms.LinkLabel
+        Me.HomepageLink = New System.Windows.Forms.LinkLabel
+        Me.AuthorLink = New System.Windows.Forms.LinkLabel
         Me.Label6 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.btnClose = New System.Windows.Forms.Button
@@ -94,8 +94,8 @@ Partial Class AboutForm
         '
         'grpreg
         '
-        Me.grpreg.Controls.Add(Me.TextBox2)
-        Me.grpreg.Controls.Add(Me.TextBox1)
+        Me.grpreg.Controls.Add(Me.HomepageLink)
+        Me.grpreg.Controls.Add(Me.AuthorLink)
         Me.grpreg.Controls.Add(Me.Label6)
         Me.grpreg.Controls.Add(Me.Label3)
         Me.grpreg.Location = New System.Drawing.Point(42, 139)
@@ -105,27 +105,27 @@ Partial Class AboutForm
         Me.grpreg.TabStop = False
         Me.grpreg.Text = "테마 및 기타"
         '
-        'TextBox2
+        'HomepageLink
         '
-        Me.TextBox2.AutoSize = True
-        Me.TextBox2.Location = New System.Drawing.Point(114, 38)
-        Me.TextBox2.Name = "TextBox2"
-        Me.TextBox2.Size = New System.Drawing.Size(107, 13)
-        Me.TextBox2.TabIndex = 6
-        Me.TextBox2.TabStop = True
-        Me.TextBox2.Text = "http://www.product-home.example"
-        AddHandler Me.TextBox2.LinkClicked, AddressOf Me.TextBox2_LinkClicked
+        Me.HomepageLink.AutoSize = True
+        Me.HomepageLink.Location = New System.Drawing.Point(114, 38)
+        Me.HomepageLink.Name = "TextBox2"
+        Me.HomepageLink.Size = New System.Drawing.Size(107, 13)
+        Me.HomepageLink.TabIndex = 6
+        Me.HomepageLink.TabStop = True
+        Me.HomepageLink.Text = "http://www.product-home.example"
+        AddHandler Me.HomepageLink.LinkClicked, AddressOf Me.HomepageLink_LinkClicked
         '
-        'TextBox1
+        'AuthorLink
         '
-        Me.TextBox1.AutoSize = True
-        Me.TextBox1.Location = New System.Drawing.Point(114, 19)
-        Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(119, 13)
-        Me.TextBox1.TabIndex = 5
-        Me.TextBox1.TabStop = True
-        Me.TextBox1.Text = ResourceStrings.LookupString(892938830)
-        AddHandler Me.TextBox1.LinkClicked, AddressOf Me.TextBox1_LinkClicked
+        Me.AuthorLink.AutoSize = True
+        Me.AuthorLink.Location = New System.Drawing.Point(114, 19)
+        Me.AuthorLink.Name = "TextBox1"
+        Me.AuthorLink.Size = New System.Drawing.Size(119, 13)
+        Me.AuthorLink.TabIndex = 5
+        Me.AuthorLink.TabStop = True
+        Me.AuthorLink.Text = ResourceStrings.LookupString(892938830)
+        AddHandler Me.AuthorLink.LinkClicked, AddressOf Me.AuthorLink_LinkClicked
         '
         'Label6
         '
@@ -155,7 +155,7 @@ Partial Class AboutForm
         Me.btnClose.TabIndex = 12
         Me.btnClose.Text = "&Close"
         Me.btnClose.UseVisualStyleBackColor = True
-        AddHandler Me.btnClose.Click, AddressOf Me.closeUpgrade
+        AddHandler Me.btnClose.Click, AddressOf Me.btnClose_Click
         '
         'image_rVertion
         '
@@ -183,7 +183,7 @@ Partial Class AboutForm
         Me.Name = "rVertion"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "rVertion"
-        AddHandler Me.Load, AddressOf Me.rVertion_VisibleChanged
+        AddHandler Me.Load, AddressOf Me.AboutForm_Load
         Me.grpxml.ResumeLayout(False)
         Me.grpxml.PerformLayout()
         Me.grpreg.ResumeLayout(False)
@@ -199,8 +199,8 @@ Partial Class AboutForm
     Private grpxml As System.Windows.Forms.GroupBox
     Private Label1 As System.Windows.Forms.Label
     Private grpreg As System.Windows.Forms.GroupBox
-    Private TextBox2 As System.Windows.Forms.LinkLabel
-    Private TextBox1 As System.Windows.Forms.LinkLabel
+    Private HomepageLink As System.Windows.Forms.LinkLabel
+    Private AuthorLink As System.Windows.Forms.LinkLabel
     Private Label6 As System.Windows.Forms.Label
     Private Label3 As System.Windows.Forms.Label
     Private btnClose As System.Windows.Forms.Button

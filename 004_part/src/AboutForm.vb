@@ -18,8 +18,8 @@ Public NotInheritable Class AboutForm
         Icon = AppResources.MainIcon
         Me.Label2.Text = AppInfo.AppName & ResourceStrings.LookupString(892939007) & AppInfo.AppVer & ResourceStrings.LookupString(892938994) & AppInfo.AppBuild & ResourceStrings.LookupString(892938986)
         image_rVertion.Image = AppResources.MainIcon.ToBitmap
-        If XmlData.IsXmlFind = True Then
-            rvert_xml.Text = XmlData.saveXML
+        If XmlData.XmlExists Then
+            rvert_xml.Text = XmlData.XmlText
         Else
             rvert_xml.Text = "No  XML Files"
         End If
@@ -28,8 +28,8 @@ Public NotInheritable Class AboutForm
         rvert_xml.SelectionAlignment = HorizontalAlignment.Center
         rvert_xml.Refresh()
         rvert_xml.DeselectAll()
-        TextBox1.Text = AppGlobals.mp_author
-        TextBox2.Text = AppGlobals.UpdateUrl
+        AuthorLink.Text = AppGlobals.mp_author
+        HomepageLink.Text = AppGlobals.UpdateUrl
         ' Focus goes to Close so that Enter or Space closes the dialog.
         btnClose.Select()
 
@@ -37,17 +37,17 @@ Public NotInheritable Class AboutForm
 
 #Region " Events "
 
-    Private Sub rVertion_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AboutForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
 
 
     End Sub
 
     'Close 
-    Private Sub closeUpgrade(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub
 
-    Private Sub TextBox1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub AuthorLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         ' Errors from launching the link are swallowed, so a click can do nothing without any
         ' message.
         Try
@@ -56,7 +56,7 @@ Public NotInheritable Class AboutForm
 
         End Try
     End Sub
-    Private Sub TextBox2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub HomepageLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Try
             ' The link text shows UpdateUrl as it is; the scheme is added only when opening it.
             Process.Start("http://" & AppGlobals.UpdateUrl)

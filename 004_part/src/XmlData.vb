@@ -5,13 +5,13 @@ Imports System.IO
 ''' </summary>
 Friend Module XmlData
 
-    Friend ReadOnly Property IsXmlFind() As Boolean
+    Friend ReadOnly Property XmlExists() As Boolean
         Get
             Return File.Exists(XmlPath())
         End Get
     End Property
 
-    Friend ReadOnly Property saveXML() As String
+    Friend ReadOnly Property XmlText() As String
         Get
             Return File.ReadAllText(XmlPath())
         End Get
