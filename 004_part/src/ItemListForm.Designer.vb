@@ -14,61 +14,61 @@ Partial Class ItemListForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Private Theme_Picker As System.Windows.Forms.ComboBox
-    Private Theme_gb As System.Windows.Forms.GroupBox
-    Private SaveandApply_bt As System.Windows.Forms.Button
+    Private Program_Picker As System.Windows.Forms.ComboBox
+    Private Program_gb As System.Windows.Forms.GroupBox
+    Private Ok_bt As System.Windows.Forms.Button
 
     Private Lblp_Name As System.Windows.Forms.Label
     Private Lblp_Version As System.Windows.Forms.Label
-    Private TheOhterTag As System.Windows.Forms.Label
+    Private UninstallTag As System.Windows.Forms.Label
     Private Lblp_Author As System.Windows.Forms.LinkLabel
-    Private LblpThemeWeb As System.Windows.Forms.LinkLabel
-    Private Lblp_Homepage As System.Windows.Forms.LinkLabel
-    Private OtherText As System.Windows.Forms.Label
-    Private ThemeListView As System.Windows.Forms.ListView
-    Private ColumnHead_Themename As System.Windows.Forms.ColumnHeader
-    Private ColumnHead_Desc As System.Windows.Forms.ColumnHeader
+    Private Lblp_KeyPath As System.Windows.Forms.LinkLabel
+    Private Lblp_InstallLocation As System.Windows.Forms.LinkLabel
+    Private UninstallText As System.Windows.Forms.Label
+    Private ColumnsListView As System.Windows.Forms.ListView
+    Private ColumnHead_Column As System.Windows.Forms.ColumnHeader
+    Private ColumnHead_Value As System.Windows.Forms.ColumnHeader
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Theme_Picker = New System.Windows.Forms.ComboBox()
-        Me.Theme_gb = New System.Windows.Forms.GroupBox()
+        Me.Program_Picker = New System.Windows.Forms.ComboBox()
+        Me.Program_gb = New System.Windows.Forms.GroupBox()
         Me.Lblp_Name = New System.Windows.Forms.Label()
         Me.Lblp_Version = New System.Windows.Forms.Label()
         Me.Lblp_Author = New System.Windows.Forms.LinkLabel()
-        Me.Lblp_Homepage = New System.Windows.Forms.LinkLabel()
-        Me.LblpThemeWeb = New System.Windows.Forms.LinkLabel()
-        Me.TheOhterTag = New System.Windows.Forms.Label()
-        Me.OtherText = New System.Windows.Forms.Label()
-        Me.ThemeListView = New System.Windows.Forms.ListView()
-        Me.ColumnHead_Themename = New System.Windows.Forms.ColumnHeader()
-        Me.ColumnHead_Desc = New System.Windows.Forms.ColumnHeader()
-        Me.SaveandApply_bt = New System.Windows.Forms.Button()
-        Me.Theme_gb.SuspendLayout()
+        Me.Lblp_InstallLocation = New System.Windows.Forms.LinkLabel()
+        Me.Lblp_KeyPath = New System.Windows.Forms.LinkLabel()
+        Me.UninstallTag = New System.Windows.Forms.Label()
+        Me.UninstallText = New System.Windows.Forms.Label()
+        Me.ColumnsListView = New System.Windows.Forms.ListView()
+        Me.ColumnHead_Column = New System.Windows.Forms.ColumnHeader()
+        Me.ColumnHead_Value = New System.Windows.Forms.ColumnHeader()
+        Me.Ok_bt = New System.Windows.Forms.Button()
+        Me.Program_gb.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Theme_Picker
+        'Program_Picker
         '
-        Me.Theme_Picker.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.Theme_Picker.Location = New System.Drawing.Point(12, 12)
-        Me.Theme_Picker.Name = "Theme_Picker"
-        Me.Theme_Picker.Size = New System.Drawing.Size(436, 21)
-        Me.Theme_Picker.TabIndex = 0
+        Me.Program_Picker.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Program_Picker.Location = New System.Drawing.Point(12, 12)
+        Me.Program_Picker.Name = "Theme_Picker"
+        Me.Program_Picker.Size = New System.Drawing.Size(436, 21)
+        Me.Program_Picker.TabIndex = 0
         '
-        'Theme_gb
+        'Program_gb
         '
-        Me.Theme_gb.Controls.Add(Me.Lblp_Name)
-        Me.Theme_gb.Controls.Add(Me.Lblp_Version)
-        Me.Theme_gb.Controls.Add(Me.Lblp_Author)
-        Me.Theme_gb.Controls.Add(Me.Lblp_Homepage)
-        Me.Theme_gb.Controls.Add(Me.LblpThemeWeb)
-        Me.Theme_gb.Controls.Add(Me.TheOhterTag)
-        Me.Theme_gb.Controls.Add(Me.OtherText)
-        Me.Theme_gb.Location = New System.Drawing.Point(12, 42)
-        Me.Theme_gb.Name = "Theme_gb"
-        Me.Theme_gb.Size = New System.Drawing.Size(436, 150)
-        Me.Theme_gb.TabIndex = 1
-        Me.Theme_gb.TabStop = False
+        Me.Program_gb.Controls.Add(Me.Lblp_Name)
+        Me.Program_gb.Controls.Add(Me.Lblp_Version)
+        Me.Program_gb.Controls.Add(Me.Lblp_Author)
+        Me.Program_gb.Controls.Add(Me.Lblp_InstallLocation)
+        Me.Program_gb.Controls.Add(Me.Lblp_KeyPath)
+        Me.Program_gb.Controls.Add(Me.UninstallTag)
+        Me.Program_gb.Controls.Add(Me.UninstallText)
+        Me.Program_gb.Location = New System.Drawing.Point(12, 42)
+        Me.Program_gb.Name = "Theme_gb"
+        Me.Program_gb.Size = New System.Drawing.Size(436, 150)
+        Me.Program_gb.TabIndex = 1
+        Me.Program_gb.TabStop = False
         '
         'Lblp_Name
         '
@@ -88,80 +88,80 @@ Partial Class ItemListForm
         Me.Lblp_Author.Location = New System.Drawing.Point(10, 60)
         Me.Lblp_Author.Name = "Lblp_Author"
         '
-        'Lblp_Homepage
+        'Lblp_InstallLocation
         '
-        Me.Lblp_Homepage.AutoSize = True
-        Me.Lblp_Homepage.Location = New System.Drawing.Point(10, 80)
-        Me.Lblp_Homepage.Name = "Lblp_Homepage"
+        Me.Lblp_InstallLocation.AutoSize = True
+        Me.Lblp_InstallLocation.Location = New System.Drawing.Point(10, 80)
+        Me.Lblp_InstallLocation.Name = "Lblp_Homepage"
         '
-        'LblpThemeWeb
+        'Lblp_KeyPath
         '
-        Me.LblpThemeWeb.AutoSize = True
-        Me.LblpThemeWeb.Location = New System.Drawing.Point(10, 100)
-        Me.LblpThemeWeb.Name = "LblpThemeWeb"
+        Me.Lblp_KeyPath.AutoSize = True
+        Me.Lblp_KeyPath.Location = New System.Drawing.Point(10, 100)
+        Me.Lblp_KeyPath.Name = "LblpThemeWeb"
         '
-        'TheOhterTag
+        'UninstallTag
         '
-        Me.TheOhterTag.AutoSize = True
-        Me.TheOhterTag.Location = New System.Drawing.Point(10, 122)
-        Me.TheOhterTag.Name = "TheOhterTag"
-        Me.TheOhterTag.Text = "Uninstall:"
+        Me.UninstallTag.AutoSize = True
+        Me.UninstallTag.Location = New System.Drawing.Point(10, 122)
+        Me.UninstallTag.Name = "TheOhterTag"
+        Me.UninstallTag.Text = "Uninstall:"
         '
-        'OtherText
+        'UninstallText
         '
-        Me.OtherText.AutoEllipsis = True
-        Me.OtherText.Location = New System.Drawing.Point(80, 122)
-        Me.OtherText.Name = "OtherText"
-        Me.OtherText.Size = New System.Drawing.Size(346, 16)
+        Me.UninstallText.AutoEllipsis = True
+        Me.UninstallText.Location = New System.Drawing.Point(80, 122)
+        Me.UninstallText.Name = "OtherText"
+        Me.UninstallText.Size = New System.Drawing.Size(346, 16)
         '
-        'ThemeListView
+        'ColumnsListView
         '
-        Me.ThemeListView.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHead_Themename, Me.ColumnHead_Desc})
-        Me.ThemeListView.FullRowSelect = True
-        Me.ThemeListView.Location = New System.Drawing.Point(12, 200)
-        Me.ThemeListView.Name = "ThemeListView"
-        Me.ThemeListView.Size = New System.Drawing.Size(436, 170)
-        Me.ThemeListView.TabIndex = 2
-        Me.ThemeListView.UseCompatibleStateImageBehavior = False
-        Me.ThemeListView.View = System.Windows.Forms.View.Details
+        Me.ColumnsListView.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHead_Column, Me.ColumnHead_Value})
+        Me.ColumnsListView.FullRowSelect = True
+        Me.ColumnsListView.Location = New System.Drawing.Point(12, 200)
+        Me.ColumnsListView.Name = "ThemeListView"
+        Me.ColumnsListView.Size = New System.Drawing.Size(436, 170)
+        Me.ColumnsListView.TabIndex = 2
+        Me.ColumnsListView.UseCompatibleStateImageBehavior = False
+        Me.ColumnsListView.View = System.Windows.Forms.View.Details
         '
-        'ColumnHead_Themename
+        'ColumnHead_Column
         '
-        Me.ColumnHead_Themename.Text = "Column"
-        Me.ColumnHead_Themename.Width = 140
+        Me.ColumnHead_Column.Text = "Column"
+        Me.ColumnHead_Column.Width = 140
         '
-        'ColumnHead_Desc
+        'ColumnHead_Value
         '
-        Me.ColumnHead_Desc.Text = "Value"
-        Me.ColumnHead_Desc.Width = 290
+        Me.ColumnHead_Value.Text = "Value"
+        Me.ColumnHead_Value.Width = 290
         '
-        'SaveandApply_bt
+        'Ok_bt
         '
-        Me.SaveandApply_bt.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.SaveandApply_bt.Location = New System.Drawing.Point(373, 380)
-        Me.SaveandApply_bt.Name = "SaveandApply_bt"
-        Me.SaveandApply_bt.Size = New System.Drawing.Size(75, 23)
-        Me.SaveandApply_bt.TabIndex = 3
-        Me.SaveandApply_bt.Text = "OK"
+        Me.Ok_bt.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Ok_bt.Location = New System.Drawing.Point(373, 380)
+        Me.Ok_bt.Name = "SaveandApply_bt"
+        Me.Ok_bt.Size = New System.Drawing.Size(75, 23)
+        Me.Ok_bt.TabIndex = 3
+        Me.Ok_bt.Text = "OK"
         '
         'ItemListForm
         '
-        Me.AcceptButton = Me.SaveandApply_bt
+        Me.AcceptButton = Me.Ok_bt
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(460, 415)
-        Me.Controls.Add(Me.Theme_Picker)
-        Me.Controls.Add(Me.Theme_gb)
-        Me.Controls.Add(Me.ThemeListView)
-        Me.Controls.Add(Me.SaveandApply_bt)
+        Me.Controls.Add(Me.Program_Picker)
+        Me.Controls.Add(Me.Program_gb)
+        Me.Controls.Add(Me.ColumnsListView)
+        Me.Controls.Add(Me.Ok_bt)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "ItemListForm"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Theme_gb.ResumeLayout(False)
-        Me.Theme_gb.PerformLayout()
+        Me.Program_gb.ResumeLayout(False)
+        Me.Program_gb.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub

@@ -33,10 +33,10 @@ Public NotInheritable Class ItemListForm
         Me.Text = AppInfo.GetTitle()
         _registry = New StartupRegistry
         For Each program As ListViewItem In _dialogContext.ItemList.Items
-            Theme_Picker.Items.Add(program.Text)
+            Program_Picker.Items.Add(program.Text)
         Next
-        AddHandler Theme_Picker.SelectedIndexChanged, AddressOf ShowProgram
-        Theme_Picker.SelectedIndex = _dialogContext.ItemList.SelectedItems(0).Index
+        AddHandler Program_Picker.SelectedIndexChanged, AddressOf ShowProgram
+        Program_Picker.SelectedIndex = _dialogContext.ItemList.SelectedItems(0).Index
     End Sub
 
     ''' <summary>
@@ -44,16 +44,16 @@ Public NotInheritable Class ItemListForm
     ''' key and uninstall command, and every column of its row in the list below.
     ''' </summary>
     Private Sub ShowProgram(ByVal sender As Object, ByVal e As EventArgs)
-        Dim program As ListViewItem = _dialogContext.ItemList.Items(Theme_Picker.SelectedIndex)
+        Dim program As ListViewItem = _dialogContext.ItemList.Items(Program_Picker.SelectedIndex)
         Lblp_Name.Text = program.Text
         Lblp_Version.Text = _registry.getProgramVersion(program.SubItems(4).Text, program.SubItems(5).Text)
         Lblp_Author.Text = program.SubItems(2).Text
-        Lblp_Homepage.Text = program.SubItems(6).Text
-        LblpThemeWeb.Text = program.SubItems(5).Text
-        OtherText.Text = program.SubItems(3).Text
-        ThemeListView.Items.Clear()
+        Lblp_InstallLocation.Text = program.SubItems(6).Text
+        Lblp_KeyPath.Text = program.SubItems(5).Text
+        UninstallText.Text = program.SubItems(3).Text
+        ColumnsListView.Items.Clear()
         For column As Integer = 1 To program.SubItems.Count - 1
-            ThemeListView.Items.Add(_dialogContext.ItemList.Columns(column).Text).SubItems.Add(program.SubItems(column).Text)
+            ColumnsListView.Items.Add(_dialogContext.ItemList.Columns(column).Text).SubItems.Add(program.SubItems(column).Text)
         Next
     End Sub
 End Class

@@ -14,19 +14,19 @@ Partial Class MainForm2
     'Windows Form 디자이너에 필요합니다.
     Private components As System.ComponentModel.IContainer
 
-    Private lblFilesD As System.Windows.Forms.Label
+    Private lblPleaseWait As System.Windows.Forms.Label
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lblFilesD = New System.Windows.Forms.Label()
+        Me.lblPleaseWait = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'lblFilesD
+        'lblPleaseWait
         '
-        Me.lblFilesD.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.lblFilesD.Name = "lblFilesD"
-        Me.lblFilesD.Text = "Please wait..."
-        Me.lblFilesD.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblPleaseWait.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblPleaseWait.Name = "lblFilesD"
+        Me.lblPleaseWait.Text = "Please wait..."
+        Me.lblPleaseWait.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'MainForm2
         '
@@ -34,7 +34,7 @@ Partial Class MainForm2
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(300, 70)
         Me.ControlBox = False
-        Me.Controls.Add(Me.lblFilesD)
+        Me.Controls.Add(Me.lblPleaseWait)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "MainForm2"
         Me.ShowInTaskbar = False
