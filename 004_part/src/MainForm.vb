@@ -61,11 +61,6 @@ Partial Public NotInheritable Class MainForm
         ' first event from rebuilding the list before the timer's first rebuild.
         suppressRebuild = True
 
-        ItemListForm._dialogContext = Me
-        MainForm3.MainWindow = Me
-
-        registrySettings = New StartupRegistry
-
         ' Setting Checked raises the CheckedChanged handlers, which write the same values back to
         ' registrySettings.
         AutoCheck.Checked = registrySettings.IsAutomaticUpdate()
