@@ -81,7 +81,7 @@ Partial Public NotInheritable Class ListViewItemComparer
                                 _culture)
                             Else
                                 Return -_sortDirection * _
-                                CInt(CompareStrings(sItemX, sItemY, _culture, _compareMethod))
+                                CompareStrings(sItemX, sItemY, _culture, _compareMethod)
                             End If
 
                         Case SortType.Number
