@@ -87,11 +87,11 @@ Partial Public NotInheritable Class MainForm3
     obj.StartProgress(Me.Handle.ToInt32(), LookupString(892939755), LookupString(892939674))
     Threading.Thread.Sleep(1000)
     _entryList.BeginUpdate()
-    Dim lx As Byte = 0
+    Dim pass As Byte = 0
     LVItemIF = 0
     ' Taken before the walk: CheckedItems shrinks as items are removed, while LVItemIF keeps rising.
     Dim LVItemsTotal As Integer = LVItems.Count * 2
-    ' The list is walked twice (lx 0 and 1), and the progress total is Count * 2 to match. Errors
+    ' The list is walked twice (pass 0 and 1), and the progress total is Count * 2 to match. Errors
     ' are silent on the first pass and shown only on the second, so a failed item gets a retry
     ' before the user hears of it.
     Do
@@ -113,7 +113,7 @@ Partial Public NotInheritable Class MainForm3
                 itm.Remove()
               End If
             Catch ex As Exception
-              If lx = 1 Then
+              If pass = 1 Then
                 MessageBox.Show(ex.Message, LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
               End If
             End Try
@@ -128,7 +128,7 @@ Partial Public NotInheritable Class MainForm3
               If Not IO.Directory.Exists(itm.Text) Then
                 itm.Remove()
               End If
-              If lx = 1 Then
+              If pass = 1 Then
                 MessageBox.Show(ex.Message, LookupString(892937591), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
               End If
             End Try
@@ -136,8 +136,8 @@ Partial Public NotInheritable Class MainForm3
         LVItemIF += 1
         Application.DoEvents()
       Next
-      lx += 1
-    Loop While lx <= 1
+      pass += 1
+    Loop While pass <= 1
     obj.Dispose()
     Application.DoEvents()
     ' The window stays on top until the first Timer tick, when Timer_Tick clears TopMost and stops
