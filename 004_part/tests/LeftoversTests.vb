@@ -24,7 +24,7 @@ Public Class LeftoversTests
 
     ''' <summary>A program with an uninstall entry, two leftover keys and an install folder with files.</summary>
     Private Class Program
-        Public ReadOnly Name As String = "H4 Leftover " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Public ReadOnly Name As String = "Test Leftover " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Public ReadOnly KeyName As String = Name.Replace(" ", "")
         Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), KeyName)
         Public ReadOnly EntryKey, OwnKey, VendorKey As String
@@ -42,7 +42,7 @@ Public Class LeftoversTests
                 own.SetValue("Path", Folder)
                 OwnKey = own.Name
             End Using
-            Using vendor As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\H4 Vendor\" & Name)
+            Using vendor As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Test Vendor\" & Name)
                 VendorKey = vendor.Name
             End Using
         End Sub
