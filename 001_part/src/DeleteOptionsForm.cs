@@ -11,13 +11,13 @@ public sealed class DeleteOptionsForm : Form
 {
 	private System.ComponentModel.IContainer components;
 	private System.Windows.Forms.Button btnBrow;
-	private System.Windows.Forms.TextBox textBox2;
+	private System.Windows.Forms.TextBox txtMoveFolder;
 	private System.Windows.Forms.RadioButton recycleOption;
 	private System.Windows.Forms.RadioButton moveOption;
 	private System.Windows.Forms.RadioButton deleteOption;
 	private System.Windows.Forms.Label label1;
 	private System.Windows.Forms.Button btnOk;
-	private System.Windows.Forms.Button button3;
+	private System.Windows.Forms.Button btnCancel;
 	private System.Windows.Forms.FolderBrowserDialog folderBrowserDialog1;
 	public DeleteOptionsForm()
 	{
@@ -27,13 +27,13 @@ public sealed class DeleteOptionsForm : Form
 	private void InitializeComponent()
 	{
         this.btnBrow = new System.Windows.Forms.Button();
-        this.textBox2 = new System.Windows.Forms.TextBox();
+        this.txtMoveFolder = new System.Windows.Forms.TextBox();
         this.recycleOption = new System.Windows.Forms.RadioButton();
         this.moveOption = new System.Windows.Forms.RadioButton();
         this.deleteOption = new System.Windows.Forms.RadioButton();
         this.label1 = new System.Windows.Forms.Label();
         this.btnOk = new System.Windows.Forms.Button();
-        this.button3 = new System.Windows.Forms.Button();
+        this.btnCancel = new System.Windows.Forms.Button();
         this.folderBrowserDialog1 = new System.Windows.Forms.FolderBrowserDialog();
         this.SuspendLayout();
         // 
@@ -47,13 +47,13 @@ public sealed class DeleteOptionsForm : Form
         this.btnBrow.UseVisualStyleBackColor = true;
         this.btnBrow.Click += new System.EventHandler(this.btnBrow_Click);
         // 
-        // textBox2
+        // txtMoveFolder
         // 
-        this.textBox2.Location = new System.Drawing.Point(12, 107);
-        this.textBox2.Name = "textBox2";
-        this.textBox2.ReadOnly = true;
-        this.textBox2.Size = new System.Drawing.Size(291, 20);
-        this.textBox2.TabIndex = 14;
+        this.txtMoveFolder.Location = new System.Drawing.Point(12, 107);
+        this.txtMoveFolder.Name = "txtMoveFolder";
+        this.txtMoveFolder.ReadOnly = true;
+        this.txtMoveFolder.Size = new System.Drawing.Size(291, 20);
+        this.txtMoveFolder.TabIndex = 14;
         // 
         // recycleOption
         // 
@@ -109,29 +109,29 @@ public sealed class DeleteOptionsForm : Form
         this.btnOk.UseVisualStyleBackColor = true;
         this.btnOk.Click += new System.EventHandler(this.OnSave);
         // 
-        // button3
+        // btnCancel
         // 
-        this.button3.DialogResult = System.Windows.Forms.DialogResult.Cancel;
-        this.button3.Location = new System.Drawing.Point(309, 134);
-        this.button3.Name = "button3";
-        this.button3.Size = new System.Drawing.Size(76, 23);
-        this.button3.TabIndex = 18;
-        this.button3.Text = "Cancel";
-        this.button3.UseVisualStyleBackColor = true;
-        this.button3.Click += new System.EventHandler(this.OnCancel);
+        this.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+        this.btnCancel.Location = new System.Drawing.Point(309, 134);
+        this.btnCancel.Name = "btnCancel";
+        this.btnCancel.Size = new System.Drawing.Size(76, 23);
+        this.btnCancel.TabIndex = 18;
+        this.btnCancel.Text = "Cancel";
+        this.btnCancel.UseVisualStyleBackColor = true;
+        this.btnCancel.Click += new System.EventHandler(this.OnCancel);
         // 
         // DeleteOptionsForm
         // 
         this.AcceptButton = this.btnOk;
         this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
         this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-        this.CancelButton = this.button3;
+        this.CancelButton = this.btnCancel;
         this.ClientSize = new System.Drawing.Size(397, 169);
-        this.Controls.Add(this.button3);
+        this.Controls.Add(this.btnCancel);
         this.Controls.Add(this.btnOk);
         this.Controls.Add(this.label1);
         this.Controls.Add(this.btnBrow);
-        this.Controls.Add(this.textBox2);
+        this.Controls.Add(this.txtMoveFolder);
         this.Controls.Add(this.recycleOption);
         this.Controls.Add(this.moveOption);
         this.Controls.Add(this.deleteOption);
@@ -163,17 +163,17 @@ public sealed class DeleteOptionsForm : Form
                 break;
             case DuplicateFilesFinder.DupDeleteType.MoveToFolder:
                 moveOption.Checked = true;
-                textBox2.Text = FileHelper.SettingInfo.MoveFolder;
+                txtMoveFolder.Text = FileHelper.SettingInfo.MoveFolder;
                moveOption.Enabled = true;
                            
                 break;    
         }
 
         //添加选项的最初默认状态
-        if (textBox2.Text.Length == 0)
+        if (txtMoveFolder.Text.Length == 0)
         {
             // An empty path falls back to a FoundDataBack folder next to the executable.
-            textBox2.Text = Application.StartupPath + "\\FoundDataBack";               
+            txtMoveFolder.Text = Application.StartupPath + "\\FoundDataBack";               
         }
         // A choice that was already checked raised no change: the path box follows it here.
         CheckedChanged(this, EventArgs.Empty);
@@ -201,15 +201,15 @@ public sealed class DeleteOptionsForm : Form
 			// still open. On failure the settings are left unchanged and the dialog stays open.
 			try
 			{			
-				if(!System.IO.Directory.Exists(textBox2.Text))
-					System.IO.Directory.CreateDirectory(textBox2.Text);
+				if(!System.IO.Directory.Exists(txtMoveFolder.Text))
+					System.IO.Directory.CreateDirectory(txtMoveFolder.Text);
 				FileHelper.SettingInfo.DeleteType=DuplicateFilesFinder.DupDeleteType.MoveToFolder;	//保留删除默认选择
-				FileHelper.SettingInfo.MoveFolder = textBox2.Text;
+				FileHelper.SettingInfo.MoveFolder = txtMoveFolder.Text;
 			}
 			catch
 			{
 				MessageBox.Show(this,"指定路径无法创建,请先创建相应文件夹才能继续！","Duplicate Files Finder",MessageBoxButtons.OK,MessageBoxIcon.Stop);
-				textBox2.Focus();
+				txtMoveFolder.Focus();
 				Cursor = Cursors.Default;
 				return;
 			}
@@ -232,7 +232,7 @@ public sealed class DeleteOptionsForm : Form
 	private void btnBrow_Click(object sender, System.EventArgs e)
 	{
 		if(folderBrowserDialog1.ShowDialog()==DialogResult.OK)
-			textBox2.Text=folderBrowserDialog1.SelectedPath;
+			txtMoveFolder.Text=folderBrowserDialog1.SelectedPath;
 	}
 
 	/// <summary>
@@ -243,12 +243,12 @@ public sealed class DeleteOptionsForm : Form
 	{
 		if(moveOption.Checked)
 		{
-			textBox2.Enabled=true;
+			txtMoveFolder.Enabled=true;
 			btnBrow.Enabled=true;
 		}
 		else
 		{
-			textBox2.Enabled=false;
+			txtMoveFolder.Enabled=false;
 			btnBrow.Enabled=false;
 		}
 	}

@@ -279,7 +279,7 @@ public class FinderTests : IDisposable
         Run(() => Click("menuDeleteOptions"), On<DeleteOptionsForm>(d =>
         {
             Field<RadioButton>(d, "moveOption").Checked = true;
-            Field<TextBox>(d, "textBox2").Text = target;
+            Field<TextBox>(d, "txtMoveFolder").Text = target;
             Field<Button>(d, "btnOk").PerformClick();
         }));
         Assert.Equal(DupDeleteType.MoveToFolder, FinderSettings.Instance.DeleteType);
